@@ -2,6 +2,7 @@ Namespace micro
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
+    Private WithEvents Item562 As System.Windows.Forms.ComboBox
 
     ''' <summary>
     ''' Same get and set behaviour as the wrappers below. Setting it rebinds the Handles-clause
