@@ -35,6 +35,16 @@ namespace Micro {
     /// The action counts only when alive and the supplied round matches the current one.
     /// </summary>
     public static bool Action(bool alive, uint round, uint supplied) { return alive && round == supplied; }
+    /// <summary>
+    /// A value a message may carry: finite, so neither NaN nor an infinity.
+    /// </summary>
+    public static bool Coordinate(float value) { return !float.IsNaN(value) && !float.IsInfinity(value); }
+    public const float LobbyDropStart = 4f, LobbyDropGravity = 18f;
+    /// <summary>
+    /// Height above rest of a display dropped from LobbyDropStart under LobbyDropGravity, by the
+    /// seconds since it was enabled: 4 at 0, zero at about 0.67 s, and below zero after.
+    /// </summary>
+    public static float LobbyDropHeight(float seconds) { return LobbyDropStart - .5f * LobbyDropGravity * seconds * seconds; }
   }
 
   // Counts each port once, the first time it is newly touched while moving.
