@@ -1,0 +1,151 @@
+// The mod's start. The game is not on this machine, so this does the game's part on the stand-ins
+// in stubs/: it loads the plugin as the mod loader does, starts a run on a stage with flat ground
+// and a MICRO player, and runs a script, a line a step, of what a person does (see README.md).
+using System;
+using System.Collections.Generic;
+using System.Globalization;
+using System.IO;
+using System.Linq;
+using BepInEx.Bootstrap;
+using BepInEx.Logging;
+using Micro;
+using RoR2;
+using RoR2.ContentManagement;
+using UnityEngine;
+using UnityEngine.Networking;
+
+static class Program
+{
+    static CharacterBody player;
+    static readonly Dictionary<string, GameObject> placed = new Dictionary<string, GameObject>();
+    static int logShown;
+
+    static int Main(string[] args)
+    {
+        var lines = args.Length > 0 ? File.ReadAllLines(args[0]) : Console.In.ReadToEnd().Split('\n');
+        Chainloader.Load<Plugin>();
+        ContentManager.LoadContent();
+        RoR2Application.Loaded();
+        StartRun();
+        foreach (var raw in lines)
+        {
+            var line = raw.Trim();
+            if (line.Length == 0 || line.StartsWith("#")) continue;
+            Console.WriteLine("> " + line);
+            try { Step(line.Split(' ', StringSplitOptions.RemoveEmptyEntries)); }
+            catch (Exception e) when (e is FormatException || e is IndexOutOfRangeException || e is KeyNotFoundException || e is ArgumentException)
+            { Console.WriteLine("cannot do that: " + e.Message); return 1; }
+        }
+        return 0;
+    }
+
+    static float F(string s) => float.Parse(s, CultureInfo.InvariantCulture);
+    static Vector3 At(string[] w, int i) => new Vector3(F(w[i]), F(w[i + 1]), F(w[i + 2]));
+
+    static void StartRun()
+    {
+        NetworkServer.active = true;
+        var ground = new GameObject("ground") { layer = LayerIndex.world.intVal };
+        var box = ground.AddComponent<BoxCollider>(); box.center = new Vector3(0, -.5f, 0); box.size = new Vector3(400, 1, 400);
+        new GameObject("Run").AddComponent<Run>();
+        var survivor = ContentManager.allLoadedContentPacks.SelectMany(p => p.survivorDefs).Single(s => s.cachedName == "MICRO");
+        var master = new GameObject("PlayerMaster").AddComponent<CharacterMaster>();
+        master.gameObject.AddComponent<Inventory>(); master.bodyPrefab = survivor.bodyPrefab;
+        var user = new GameObject("NetworkUser").AddComponent<NetworkUser>();
+        master.gameObject.AddComponent<PlayerCharacterMasterController>().networkUser = user;
+        var camera = new GameObject("Camera").AddComponent<Camera>();
+        var rig = camera.gameObject.AddComponent<CameraRigController>(); rig.sceneCam = camera;
+        user.master = master; user.localUser = new LocalUser { currentNetworkUser = user, cameraRigController = rig };
+        NetworkUser.localPlayers.Add(user);
+        player = master.SpawnBody(Vector3.zero, Quaternion.identity);
+        rig.target = player.gameObject;
+        player.teamComponent.teamIndex = TeamIndex.Player;
+        Engine.Frame();
+    }
+
+    // An enemy or boss: a body with health and a hurt box, on the monster team.
+    static void Enemy(string name, Vector3 position, float health, bool boss)
+    {
+        var enemy = new GameObject(name);
+        enemy.transform.position = position;
+        enemy.AddComponent<NetworkIdentity>();
+        var body = enemy.AddComponent<CharacterBody>(); body.isBoss = boss;
+        enemy.AddComponent<TeamComponent>().teamIndex = TeamIndex.Monster;
+        var hp = enemy.AddComponent<HealthComponent>(); hp.fullHealth = hp.health = health;
+        var hurt = new GameObject(name + " hurt box") { layer = LayerIndex.entityPrecise.intVal }.AddComponent<HurtBox>();
+        hurt.transform.SetParent(enemy.transform, false); hurt.transform.localPosition = Vector3.up; hurt.healthComponent = hp;
+        var collider = hurt.gameObject.AddComponent<BoxCollider>(); collider.size = new Vector3(1, 2, 1);
+        NetworkServer.Spawn(enemy);
+        placed[name] = enemy;
+    }
+
+    static void Interactable(string name, string label, Vector3 position)
+    {
+        var thing = new GameObject(name); thing.transform.position = position;
+        var purchase = thing.AddComponent<PurchaseInteraction>();
+        if (label != null) { purchase.displayNameToken = "EXAMPLE_" + name.ToUpperInvariant(); Language.strings[purchase.displayNameToken] = label; }
+        placed[name] = thing;
+    }
+
+    static GenericSkill Skill(string slot) => slot switch
+    {
+        "primary" => player.skillLocator.primary, "secondary" => player.skillLocator.secondary,
+        "utility" => player.skillLocator.utility, "special" => player.skillLocator.special,
+        _ => throw new ArgumentException("no skill slot " + slot),
+    };
+
+    static void Wait(float seconds) { for (float t = 0; t < seconds - 1e-4f; t += .02f) Engine.Frame(.02f); }
+
+    static void Step(string[] w)
+    {
+        switch (w[0])
+        {
+            case "enemy": Enemy(w[1], At(w, 2), w.Length > 5 ? F(w[5]) : 100, false); break;
+            case "boss": Enemy(w[1], At(w, 2), w.Length > 5 ? F(w[5]) : 1000, true); break;
+            case "interactable": Interactable(w[1], w.Length > 5 ? string.Join(" ", w.Skip(5)) : null, At(w, 2)); break;
+            case "variant": player.skillLocator.special.variantIndex = w[1] == "browse" ? 1 : 0; break;
+            case "aim":
+                var target = w.Length == 2 ? placed[w[1]].transform.position + Vector3.up : At(w, 1);
+                player.inputBank.aimDirection = (target - player.inputBank.aimOrigin).normalized; break;
+            case "skill":
+                var skill = Skill(w[1]);
+                Console.WriteLine(skill.ExecuteIfReady() ? w[1] + " used" : w[1] + " not ready");
+                Engine.Frame(); break;
+            case "key": Input.Press(Enum.Parse<KeyCode>(w[1])); Engine.Frame(); Input.Release(Enum.Parse<KeyCode>(w[1])); break;
+            case "hold": Input.Press(Enum.Parse<KeyCode>(w[1])); break;
+            case "release": Input.Release(Enum.Parse<KeyCode>(w[1])); break;
+            case "click": GUI.Click(new Vector2(F(w[1]), F(w[2]))); Engine.Frame(); break;
+            case "wait": Wait(F(w[1])); break;
+            case "print": Print(w[1], w.Length > 2 ? w[2] : null); break;
+            default: throw new ArgumentException("unknown step " + w[0]);
+        }
+    }
+
+    static void Print(string what, string name)
+    {
+        switch (what)
+        {
+            case "overlay": foreach (var line in GUI.Drawn) Console.WriteLine("  " + line); break;
+            case "phase":
+                var controller = player.GetComponent<MicroController>();
+                Console.WriteLine("  phase " + controller.Phase + (controller.Game != null ? ", game " + controller.Game.Kind : "")); break;
+            case "bodies":
+                foreach (var body in UnityEngine.Object.FindObjectsOfType<CharacterBody>())
+                    Console.WriteLine($"  {body.name}: health {body.healthComponent.health:0.##}/{body.healthComponent.fullHealth:0.##} at {body.transform.position}"); break;
+            case "items":
+                var inventory = player.inventory;
+                foreach (var (item, count) in inventory.Items) Console.WriteLine($"  item {ItemCatalog.GetItemDef(item).name} x{count}");
+                for (uint set = 0; set < inventory.equipmentSetCount; set++) Console.WriteLine($"  equipment set {set}: {inventory.GetEquipment(0, set).equipmentIndex}");
+                break;
+            case "children":
+                var root = name == null || name == "player" ? player.gameObject : placed[name];
+                foreach (var t in root.GetComponentsInChildren<Transform>(true))
+                    Console.WriteLine("  " + t.name + ": " + string.Join(", ", t.GetComponents<Component>().Skip(1).Select(c => c.GetType().Name)));
+                break;
+            case "log":
+                foreach (var line in ManualLogSource.All.Skip(logShown)) Console.WriteLine("  " + line);
+                logShown = ManualLogSource.All.Count; break;
+            default: throw new ArgumentException("nothing to print called " + what);
+        }
+    }
+}
