@@ -14,19 +14,16 @@ using RoR2.ContentManagement;
 using UnityEngine;
 using UnityEngine.Networking;
 
-static class Program
+public static class Program
 {
-    static CharacterBody player;
-    static readonly Dictionary<string, GameObject> placed = new Dictionary<string, GameObject>();
+    public static CharacterBody player;
+    public static readonly Dictionary<string, GameObject> placed = new Dictionary<string, GameObject>();
     static int logShown;
 
     static int Main(string[] args)
     {
         var lines = args.Length > 0 ? File.ReadAllLines(args[0]) : Console.In.ReadToEnd().Split('\n');
-        Chainloader.Load<Plugin>();
-        ContentManager.LoadContent();
-        RoR2Application.Loaded();
-        StartRun();
+        Load();
         foreach (var raw in lines)
         {
             var line = raw.Trim();
@@ -42,8 +39,12 @@ static class Program
     static float F(string s) => float.Parse(s, CultureInfo.InvariantCulture);
     static Vector3 At(string[] w, int i) => new Vector3(F(w[i]), F(w[i + 1]), F(w[i + 2]));
 
-    static void StartRun()
+    // Loads the plugin as the mod loader and the game do, and starts a run with a MICRO player.
+    public static void Load()
     {
+        Chainloader.Load<Plugin>();
+        ContentManager.LoadContent();
+        RoR2Application.Loaded();
         NetworkServer.active = true;
         var ground = new GameObject("ground") { layer = LayerIndex.world.intVal };
         var box = ground.AddComponent<BoxCollider>(); box.center = new Vector3(0, -.5f, 0); box.size = new Vector3(400, 1, 400);
@@ -64,7 +65,7 @@ static class Program
     }
 
     // An enemy or boss: a body with health and a hurt box, on the monster team.
-    static void Enemy(string name, Vector3 position, float health, bool boss)
+    public static void Enemy(string name, Vector3 position, float health, bool boss)
     {
         var enemy = new GameObject(name);
         enemy.transform.position = position;
@@ -94,7 +95,7 @@ static class Program
         _ => throw new ArgumentException("no skill slot " + slot),
     };
 
-    static void Wait(float seconds) { for (float t = 0; t < seconds - 1e-4f; t += .02f) Engine.Frame(.02f); }
+    public static void Wait(float seconds) { for (float t = 0; t < seconds - 1e-4f; t += .02f) Engine.Frame(.02f); }
 
     static void Step(string[] w)
     {

@@ -1,5 +1,4 @@
 using System.Linq;
-using BepInEx.Bootstrap;
 using BepInEx.Logging;
 using Micro;
 using RoR2;
@@ -15,9 +14,7 @@ public class LoadTests
     [Fact]
     public void PluginLoadsMicroContentAndInstallsOnLoad()
     {
-        Chainloader.Load<Plugin>();
-        ContentManager.LoadContent();
-        RoR2Application.Loaded();
+        World.Ensure();
 
         var pack = ContentManager.allLoadedContentPacks.Single(p => p.identifier == "local.micro.survivor");
         var body = pack.bodyPrefabs.Single();
