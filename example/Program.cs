@@ -108,11 +108,17 @@ public static class Program
             case "aim":
                 var target = w.Length == 2 ? placed[w[1]].transform.position + Vector3.up : At(w, 1);
                 player.inputBank.aimDirection = (target - player.inputBank.aimOrigin).normalized; break;
+            case "skill" when w.Length > 2 && w[2] == "release": Skill(w[1]).Held = false; Engine.Frame(); break;
             case "skill":
                 var skill = Skill(w[1]);
+                skill.Held = w.Length > 2 && w[2] == "hold";
                 Console.WriteLine(skill.ExecuteIfReady() ? w[1] + " used" : w[1] + " not ready");
                 Engine.Frame(); break;
-            case "key": Input.Press(Enum.Parse<KeyCode>(w[1])); Engine.Frame(); Input.Release(Enum.Parse<KeyCode>(w[1])); break;
+            case "key":
+                Input.Press(Enum.Parse<KeyCode>(w[1]));
+                // Escape opens the game's pause screen.
+                if (w[1] == "Escape") RoR2.UI.PauseScreenController.InstantiatePauseScreen(false);
+                Engine.Frame(); Input.Release(Enum.Parse<KeyCode>(w[1])); break;
             case "hold": Input.Press(Enum.Parse<KeyCode>(w[1])); break;
             case "release": Input.Release(Enum.Parse<KeyCode>(w[1])); break;
             case "click": GUI.Click(new Vector2(F(w[1]), F(w[2]))); Engine.Frame(); break;
