@@ -33,10 +33,10 @@ namespace MonoMod.Cil
         public bool TryGotoNext(MoveType moveType, params Func<Instruction, bool>[] predicates)
         {
             var list = context.Instrs;
-            for (int i = index + (moveType == MoveType.After ? 0 : 1) - (index == 0 && moveType != MoveType.After ? 1 : 0); i + predicates.Length <= list.Count; i++)
+            // After a match the cursor stands past it; before one it stands on it, so the next search starts one on.
+            for (int i = moveType == MoveType.After || index == 0 ? index : index + 1; i + predicates.Length <= list.Count; i++)
                 if (predicates.Select((p, k) => p(list[i + k])).All(x => x))
                 {
-                    if (i < index) continue;
                     index = moveType == MoveType.After ? i + predicates.Length : i;
                     return true;
                 }

@@ -149,7 +149,6 @@ namespace RoR2
         {
             if (!prefab) return;
             Spawned.Add(prefab.name);
-            Engine.keepPrefab = false;
             var effect = UnityEngine.Object.Instantiate(prefab, data.origin, Quaternion.identity);
             effect.SetActive(true);
             effect.GetComponent<EffectComponent>().effectData = data;

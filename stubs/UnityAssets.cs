@@ -93,7 +93,6 @@ namespace UnityEngine
         public int[] GetTriangles(int submesh) => (int[])triangles[submesh].Clone();
         public void SetTriangles(List<int> values, int submesh) => triangles[submesh] = values.ToArray();
         public void SetTriangles(int[] values, int submesh) => triangles[submesh] = (int[])values.Clone();
-        public int[] triangles_all => triangles.SelectMany(t => t).ToArray();
         public Bounds bounds
         {
             get

@@ -241,8 +241,6 @@ namespace UnityEngine
         public Vector3 right => rotation * Vector3.right;
         public Vector3 TransformPoint(Vector3 p) => localToWorldMatrix.MultiplyPoint3x4(p);
         public Vector3 TransformVector(Vector3 v) => localToWorldMatrix.MultiplyVector(v);
-        public Vector3 InverseTransformPoint(Vector3 p) => worldToLocalMatrix.MultiplyPoint3x4(p);
-        public Transform Find(string n) => Children.FirstOrDefault(c => c.name == n || c.gameObject.name == n);
         public new string name { get => gameObject.name; set => gameObject.name = value; }
     }
 
