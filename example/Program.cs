@@ -18,11 +18,12 @@ public static class Program
 {
     public static CharacterBody player;
     public static readonly Dictionary<string, GameObject> placed = new Dictionary<string, GameObject>();
-    static int logShown;
+    static int logShown, soundsShown;
 
     static int Main(string[] args)
     {
-        var lines = args.Length > 0 ? File.ReadAllLines(args[0]) : Console.In.ReadToEnd().Split('\n');
+        // Steps are read as they come, so a person can type them one at a time.
+        var lines = args.Length > 0 ? File.ReadLines(args[0]) : ReadSteps();
         Load();
         foreach (var raw in lines)
         {
@@ -35,6 +36,8 @@ public static class Program
         }
         return 0;
     }
+
+    static IEnumerable<string> ReadSteps() { for (string line; (line = Console.ReadLine()) != null;) yield return line; }
 
     static float F(string s) => float.Parse(s, CultureInfo.InvariantCulture);
     static Vector3 At(string[] w, int i) => new Vector3(F(w[i]), F(w[i + 1]), F(w[i + 2]));
@@ -97,7 +100,7 @@ public static class Program
 
     public static void Wait(float seconds) { for (float t = 0; t < seconds - 1e-4f; t += .02f) Engine.Frame(.02f); }
 
-    static void Step(string[] w)
+    public static void Step(string[] w)
     {
         switch (w[0])
         {
@@ -149,6 +152,9 @@ public static class Program
                 foreach (var t in root.GetComponentsInChildren<Transform>(true))
                     Console.WriteLine("  " + t.name + ": " + string.Join(", ", t.GetComponents<Component>().Skip(1).Select(c => c.GetType().Name)));
                 break;
+            case "sounds":
+                foreach (var clip in AudioSource.Played.Skip(soundsShown)) Console.WriteLine("  played " + clip);
+                soundsShown = AudioSource.Played.Count; break;
             case "log":
                 foreach (var line in ManualLogSource.All.Skip(logShown)) Console.WriteLine("  " + line);
                 logShown = ManualLogSource.All.Count; break;

@@ -8,7 +8,7 @@ namespace Micro {
         internal void Play(WaveAudio.Pcm pcm, float volume) {
             if (!host) { host = new GameObject("MICRO wave output"); UnityEngine.Object.DontDestroyOnLoad(host); source = host.AddComponent<AudioSource>(); }
             Release();
-            var clip = AudioClip.Create("MICRO wave " + pcm.Samples.Length / pcm.Channels * 1000 / pcm.Rate + "ms", pcm.Samples.Length / pcm.Channels, pcm.Channels, pcm.Rate, false);
+            var clip = AudioClip.Create("MICRO wave " + Math.Round(pcm.Samples.Length / pcm.Channels * 1000.0 / pcm.Rate) + "ms", pcm.Samples.Length / pcm.Channels, pcm.Channels, pcm.Rate, false);
             clip.SetData(pcm.Samples, 0);
             source.clip = clip; source.volume = volume; source.Play();
         }

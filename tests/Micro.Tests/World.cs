@@ -25,4 +25,6 @@ static class World
     }
     public static void Ensure() { }
     public static void Frames(float seconds) => Program.Wait(seconds);
+    /// <summary>One step of the start's script, as a person types it.</summary>
+    public static void Do(string step) => Program.Step(step.Split(' '));
 }
