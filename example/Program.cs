@@ -16,9 +16,9 @@ using UnityEngine.Networking;
 
 public static class Program
 {
-    public static CharacterBody player;
+    public static CharacterBody player, actor;
     public static readonly Dictionary<string, GameObject> placed = new Dictionary<string, GameObject>();
-    static int logShown, soundsShown;
+    static int logShown, soundsShown, shotsShown;
 
     static int Main(string[] args)
     {
@@ -62,7 +62,7 @@ public static class Program
         user.master = master; user.localUser = new LocalUser { currentNetworkUser = user, cameraRigController = rig };
         NetworkUser.localPlayers.Add(user);
         player = master.SpawnBody(Vector3.zero, Quaternion.identity);
-        rig.target = player.gameObject;
+        rig.target = player.gameObject; actor = player;
         player.teamComponent.teamIndex = TeamIndex.Player;
         Engine.Frame();
     }
@@ -83,6 +83,18 @@ public static class Program
         placed[name] = enemy;
     }
 
+    // The game's own robot on the player's side, to compare its weapons with MICRO's.
+    public static CharacterBody Robot(string name, Vector3 position)
+    {
+        var master = new GameObject(name + " master").AddComponent<CharacterMaster>();
+        master.gameObject.AddComponent<Inventory>();
+        master.bodyPrefab = RoR2.GameAssets.Find("RoR2/Base/Toolbot/ToolbotBody.prefab") as GameObject;
+        var body = master.SpawnBody(position, Quaternion.identity);
+        body.gameObject.name = name; body.teamComponent.teamIndex = TeamIndex.Player;
+        placed[name] = body.gameObject;
+        return body;
+    }
+
     static void Interactable(string name, string label, Vector3 position)
     {
         var thing = new GameObject(name); thing.transform.position = position;
@@ -93,8 +105,8 @@ public static class Program
 
     static GenericSkill Skill(string slot) => slot switch
     {
-        "primary" => player.skillLocator.primary, "secondary" => player.skillLocator.secondary,
-        "utility" => player.skillLocator.utility, "special" => player.skillLocator.special,
+        "primary" => actor.skillLocator.primary, "secondary" => actor.skillLocator.secondary,
+        "utility" => actor.skillLocator.utility, "special" => actor.skillLocator.special,
         _ => throw new ArgumentException("no skill slot " + slot),
     };
 
@@ -110,7 +122,9 @@ public static class Program
             case "variant": player.skillLocator.special.variantIndex = w[1] == "browse" ? 1 : 0; break;
             case "aim":
                 var target = w.Length == 2 ? placed[w[1]].transform.position + Vector3.up : At(w, 1);
-                player.inputBank.aimDirection = (target - player.inputBank.aimOrigin).normalized; break;
+                actor.inputBank.aimDirection = (target - actor.inputBank.aimOrigin).normalized; break;
+            case "robot": Robot(w[1], At(w, 2)); break;
+            case "as": actor = w[1] == "player" ? player : placed[w[1]].GetComponent<CharacterBody>(); break;
             case "skill" when w.Length > 2 && w[2] == "release": Skill(w[1]).Held = false; Engine.Frame(); break;
             case "skill":
                 var skill = Skill(w[1]);
@@ -152,6 +166,9 @@ public static class Program
                 foreach (var t in root.GetComponentsInChildren<Transform>(true))
                     Console.WriteLine("  " + t.name + ": " + string.Join(", ", t.GetComponents<Component>().Skip(1).Select(c => c.GetType().Name)));
                 break;
+            case "shots":
+                foreach (var (owner, tracer, damage) in BulletAttack.Fired.Skip(shotsShown)) Console.WriteLine($"  {owner} fired {(tracer == "" ? "no tracer" : tracer)} for {damage:0.##}");
+                shotsShown = BulletAttack.Fired.Count; break;
             case "sounds":
                 foreach (var clip in AudioSource.Played.Skip(soundsShown)) Console.WriteLine("  played " + clip);
                 soundsShown = AudioSource.Played.Count; break;

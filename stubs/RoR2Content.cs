@@ -158,6 +158,8 @@ namespace RoR2
             Engine.buildingPrefabs = true;
             try
             {
+                BaseNailgunState.tracerEffectPrefab = new GameObject("TracerToolbotNails");
+                FireSpear.rebarTracer = new GameObject("TracerToolbotRebar");
                 var body = new GameObject("ToolbotBody");
                 body.AddComponent<NetworkIdentity>();
                 var character = body.AddComponent<CharacterBody>(); character.baseNameToken = "TOOLBOT_BODY_NAME";

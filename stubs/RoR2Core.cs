@@ -339,6 +339,8 @@ namespace EntityStates.Toolbot
     }
     public class FireSpear : GenericBulletBaseState, IToolbotPrimarySkillState
     {
+        public static GameObject rebarTracer;
+        public FireSpear() => tracerEffectPrefab = rebarTracer;
         public Transform muzzleTransform { get; set; } string IToolbotPrimarySkillState.muzzleName { get => muzzleName; set => muzzleName = value; }
         public int currentHand { get; set; } public bool isInDualWield { get; set; }
     }

@@ -157,6 +157,7 @@ namespace UnityEngine
     public class Component : Object
     {
         public GameObject gameObject { get; internal set; }
+        public new string name { get => gameObject.name; set => gameObject.name = value; }
         public Transform transform => gameObject.transform;
         public string tag => "Untagged";
         public T GetComponent<T>() => gameObject.GetComponent<T>();
