@@ -95,10 +95,10 @@ public static class Program
         return body;
     }
 
-    static void Interactable(string name, string label, Vector3 position)
+    static void Interactable(string name, string label, Vector3 position, CostTypeIndex cost = CostTypeIndex.None)
     {
         var thing = new GameObject(name); thing.transform.position = position;
-        var purchase = thing.AddComponent<PurchaseInteraction>();
+        var purchase = thing.AddComponent<PurchaseInteraction>(); purchase.costType = cost;
         if (label != null) { purchase.displayNameToken = "EXAMPLE_" + name.ToUpperInvariant(); Language.strings[purchase.displayNameToken] = label; }
         placed[name] = thing;
     }
@@ -119,6 +119,18 @@ public static class Program
             case "enemy": Enemy(w[1], At(w, 2), w.Length > 5 ? F(w[5]) : 100, false); break;
             case "boss": Enemy(w[1], At(w, 2), w.Length > 5 ? F(w[5]) : 1000, true); break;
             case "interactable": Interactable(w[1], w.Length > 5 ? string.Join(" ", w.Skip(5)) : null, At(w, 2)); break;
+            case "trade": Interactable(w[1], w.Length > 5 ? string.Join(" ", w.Skip(5)) : null, At(w, 2), CostTypeIndex.Equipment); break;
+            case "buy":
+                var purchase = placed[w[1]].GetComponent<PurchaseInteraction>(); int bought = purchase.Buyers.Count;
+                purchase.OnInteractionBegin(actor.GetComponent<Interactor>());
+                Console.WriteLine(purchase.Buyers.Count > bought ? "bought " + w[1] : "cannot buy " + w[1]); break;
+            case "pickup":
+                var pickup = new GameObject("pickup").AddComponent<GenericPickupController>();
+                pickup.pickup.pickupIndex = PickupCatalog.FindPickupIndex((EquipmentIndex)int.Parse(w[1]));
+                pickup.OnInteractionBegin(actor.GetComponent<Interactor>()); break;
+            // Holding interact and pressing equipment switches the active set in the game.
+            case "set": actor.inventory.SetActiveEquipmentSet(byte.Parse(w[1])); break;
+            case "equipment": Console.WriteLine(actor.GetComponent<EquipmentSlot>().Execute() ? "equipment used" : "equipment did nothing"); break;
             case "variant": player.skillLocator.special.variantIndex = w[1] == "browse" ? 1 : 0; break;
             case "aim":
                 var target = w.Length == 2 ? placed[w[1]].transform.position + Vector3.up : At(w, 1);
@@ -157,9 +169,13 @@ public static class Program
                 foreach (var body in UnityEngine.Object.FindObjectsOfType<CharacterBody>())
                     Console.WriteLine($"  {body.name}: health {body.healthComponent.health:0.##}/{body.healthComponent.fullHealth:0.##} at {body.transform.position}"); break;
             case "items":
-                var inventory = player.inventory;
+                var inventory = actor.inventory;
                 foreach (var (item, count) in inventory.Items) Console.WriteLine($"  item {ItemCatalog.GetItemDef(item).name} x{count}");
-                for (uint set = 0; set < inventory.equipmentSetCount; set++) Console.WriteLine($"  equipment set {set}: {inventory.GetEquipment(0, set).equipmentIndex}");
+                for (uint set = 0; set < inventory.equipmentSetCount; set++)
+                {
+                    var equipment = inventory.GetEquipment(0, set).equipmentIndex;
+                    Console.WriteLine($"  equipment set {set}{(inventory.GetActiveEquipmentSetInSlot(0) == set ? " (active)" : "")}: {(equipment == EthranetExplorer.Ethranet.PortableComputerIndex ? "Portable Computer" : equipment)}");
+                }
                 break;
             case "children":
                 var root = name == null || name == "player" ? player.gameObject : placed[name];
