@@ -151,6 +151,7 @@ public static class Program
             case "hold": Input.Press(Enum.Parse<KeyCode>(w[1])); break;
             case "release": Input.Release(Enum.Parse<KeyCode>(w[1])); break;
             case "click": GUI.Click(new Vector2(F(w[1]), F(w[2]))); Engine.Frame(); break;
+            case "point": Input.mousePosition = new Vector3(F(w[1]), Screen.height - F(w[2])); Engine.Frame(); break;
             case "wait": Wait(F(w[1])); break;
             case "print": Print(w[1], w.Length > 2 ? w[2] : null); break;
             default: throw new ArgumentException("unknown step " + w[0]);
@@ -182,6 +183,9 @@ public static class Program
                 foreach (var t in root.GetComponentsInChildren<Transform>(true))
                     Console.WriteLine("  " + t.name + ": " + string.Join(", ", t.GetComponents<Component>().Skip(1).Select(c => c.GetType().Name)));
                 break;
+            case "camera":
+                var rig = player.master.GetComponent<PlayerCharacterMasterController>().networkUser.localUser.cameraRigController;
+                Console.WriteLine($"  camera at {rig.currentCameraState.position}{(rig.hasOverride ? ", previewing" : "")}"); break;
             case "shots":
                 foreach (var (owner, tracer, damage) in BulletAttack.Fired.Skip(shotsShown)) Console.WriteLine($"  {owner} fired {(tracer == "" ? "no tracer" : tracer)} for {damage:0.##}");
                 shotsShown = BulletAttack.Fired.Count; break;
