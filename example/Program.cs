@@ -76,6 +76,7 @@ public static class Program
         var body = enemy.AddComponent<CharacterBody>(); body.isBoss = boss;
         enemy.AddComponent<TeamComponent>().teamIndex = TeamIndex.Monster;
         var hp = enemy.AddComponent<HealthComponent>(); hp.fullHealth = hp.health = health;
+        var capsule = enemy.AddComponent<CapsuleCollider>(); capsule.center = Vector3.up; capsule.radius = .5f; capsule.height = 2;
         var hurt = new GameObject(name + " hurt box") { layer = LayerIndex.entityPrecise.intVal }.AddComponent<HurtBox>();
         hurt.transform.SetParent(enemy.transform, false); hurt.transform.localPosition = Vector3.up; hurt.healthComponent = hp;
         var collider = hurt.gameObject.AddComponent<BoxCollider>(); collider.size = new Vector3(1, 2, 1);
@@ -165,10 +166,10 @@ public static class Program
             case "overlay": foreach (var line in GUI.Drawn) Console.WriteLine("  " + line); break;
             case "phase":
                 var controller = player.GetComponent<MicroController>();
-                Console.WriteLine("  phase " + controller.Phase + (controller.Game != null ? ", game " + controller.Game.Kind : "")); break;
+                Console.WriteLine("  phase " + controller.Phase + (controller.Game != null ? ", game " + controller.Game.Kind : "") + (controller.Scrolling ? ", scrolling" : "")); break;
             case "bodies":
                 foreach (var body in UnityEngine.Object.FindObjectsOfType<CharacterBody>())
-                    Console.WriteLine($"  {body.name}: health {body.healthComponent.health:0.##}/{body.healthComponent.fullHealth:0.##} at {body.transform.position}"); break;
+                    Console.WriteLine($"  {body.name}: health {body.healthComponent.health:0.##}/{body.healthComponent.fullHealth:0.##} at {body.transform.position}{string.Concat(body.Buffs.Select(b => ", buff " + b.name))}"); break;
             case "items":
                 var inventory = actor.inventory;
                 foreach (var (item, count) in inventory.Items) Console.WriteLine($"  item {ItemCatalog.GetItemDef(item).name} x{count}");

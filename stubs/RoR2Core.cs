@@ -88,12 +88,18 @@ namespace RoR2
     public sealed class CharacterMotor : MonoBehaviour
     {
         public Vector3 velocity, moveDirection, rootMotion; public float mass = 100;
-        // Moves the body by its velocity each fixed step, through the game's UpdateVelocity.
+        // Moves the body by its velocity each fixed step, through the game's UpdateVelocity; a step
+        // into another body's collider is not taken, unless IsColliderValidForCollisions says it
+        // doesn't count.
         void FixedUpdate()
         {
             var v = velocity; UpdateVelocity(ref v, Time.fixedDeltaTime); velocity = v;
-            transform.position += (velocity + rootMotion) * Time.fixedDeltaTime; rootMotion = Vector3.zero;
+            var next = transform.position + (velocity + rootMotion) * Time.fixedDeltaTime; rootMotion = Vector3.zero;
+            if (!Touching(next).Except(Touching(transform.position)).Any()) transform.position = next;
         }
+        IEnumerable<Collider> Touching(Vector3 at) => GetComponent<CapsuleCollider>() is { } c
+            ? Physics.OverlapCapsule(at + Vector3.up * c.radius, at + Vector3.up * (c.height - c.radius), c.radius, LayerIndex.defaultLayer.mask).Where(IsColliderValidForCollisions)
+            : Enumerable.Empty<Collider>();
         [MethodImpl(MethodImplOptions.NoInlining)]
         public void UpdateVelocity(ref Vector3 currentVelocity, float deltaTime)
         {
@@ -352,6 +358,7 @@ namespace EntityStates.Toolbot
         public float baseDuration = 2.2f, speedMultiplier = 2.2f;
         public GameObject startEffectPrefab, endEffectPrefab;
         public override void OnEnter() { base.OnEnter(); if (characterBody) characterBody.AddBuff(RoR2Content.Buffs.ArmorBoost); }
+        public override void FixedUpdate() { base.FixedUpdate(); if (isAuthority && fixedAge >= baseDuration) outer.SetNextStateToMain(); }
         public override void OnExit() { if (characterBody) characterBody.RemoveBuff(RoR2Content.Buffs.ArmorBoost); base.OnExit(); }
     }
 }
