@@ -137,6 +137,12 @@ public static class Program
                 var target = w.Length == 2 ? placed[w[1]].transform.position + Vector3.up : At(w, 1);
                 actor.inputBank.aimDirection = (target - actor.inputBank.aimOrigin).normalized; break;
             case "robot": Robot(w[1], At(w, 2)); break;
+            // The character select shows the survivor's display on a pad in the lobby.
+            case "lobby":
+                var pad = new GameObject("lobby pad"); pad.transform.position = new Vector3(0, 0, -300);
+                var survivor = ContentManager.allLoadedContentPacks.SelectMany(p => p.survivorDefs).Single(s => s.cachedName == "MICRO");
+                placed["display"] = UnityEngine.Object.Instantiate(survivor.displayPrefab, pad.transform); placed["display"].name = "MICRO display";
+                Engine.Frame(); break;
             case "as": actor = w[1] == "player" ? player : placed[w[1]].GetComponent<CharacterBody>(); break;
             case "skill" when w.Length > 2 && w[2] == "release": Skill(w[1]).Held = false; Engine.Frame(); break;
             case "skill":
@@ -181,8 +187,10 @@ public static class Program
                 break;
             case "children":
                 var root = name == null || name == "player" ? player.gameObject : placed[name];
+                Console.WriteLine($"  {root.name} at {root.transform.position}");
                 foreach (var t in root.GetComponentsInChildren<Transform>(true))
-                    Console.WriteLine("  " + t.name + ": " + string.Join(", ", t.GetComponents<Component>().Skip(1).Select(c => c.GetType().Name)));
+                    Console.WriteLine("  " + t.name + (t.gameObject.activeSelf ? "" : " (hidden)") + ": " + string.Join(", ", t.GetComponents<Component>().Skip(1).Select(c =>
+                        c.GetType().Name + (c is Renderer r ? "[" + string.Join(" ", r.sharedMaterials.Select(m => m ? m.name : "none")) + "]" : ""))));
                 break;
             case "camera":
                 var rig = player.master.GetComponent<PlayerCharacterMasterController>().networkUser.localUser.cameraRigController;

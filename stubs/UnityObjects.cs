@@ -31,6 +31,8 @@ namespace UnityEngine
         internal virtual void Kill() => destroyed = true;
         public static void DontDestroyOnLoad(Object o) { }
         public static T Instantiate<T>(T original) where T : Object => (T)original.Duplicate();
+        public static T Instantiate<T>(T original, Transform parent) where T : Object =>
+            original is GameObject g ? (T)(Object)GameObject.Clone(g, parent, new Dictionary<Object, Object>(), true) : Instantiate(original);
         public static T Instantiate<T>(T original, Vector3 position, Quaternion rotation) where T : Object
         {
             var copy = Instantiate(original);

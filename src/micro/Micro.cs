@@ -376,7 +376,7 @@ public sealed class Plugin:BaseUnityPlugin
         Family(locator.special,"MICROSpecial",new SkillDef[]{attack,utility});
         locator.passiveSkill.enabled=true;locator.passiveSkill.skillNameToken="MICRO_BUILTIN";locator.passiveSkill.skillDescriptionToken="MICRO_BUILTIN_DESC";locator.passiveSkill.icon=Ethranet.ComputerIcon;
         MicroModel.Build(body.GetComponent<ModelLocator>().modelTransform.gameObject,Ghost);
-        var display=PrefabAPI.InstantiateClone(native.displayPrefab,"MICRODisplay",false);MicroModel.Build(display,Ghost);
+        var display=PrefabAPI.InstantiateClone(native.displayPrefab,"MICRODisplay",false);MicroModel.Build(display,Ghost);display.AddComponent<MicroLobbyDrop>();
         var survivor=UnityEngine.Object.Instantiate(native);
         survivor.name=survivor.cachedName="MICRO";survivor.bodyPrefab=body;survivor.displayPrefab=display;survivor.displayNameToken="MICRO_NAME";survivor.descriptionToken="MICRO_DESC";survivor.outroFlavorToken="MICRO_OUTRO";survivor.mainEndingEscapeFailureFlavorToken="MICRO_OUTRO";survivor.desiredSortPosition=74;survivor.unlockableDef=null;survivor.primaryColor=new Color(.7f,.3f,.9f);
         LanguageAPI.Add("MICRO_NAME","MICRO");LanguageAPI.Add("MICRO_SUBTITLE","THE DESKTOP SURVIVOR");
