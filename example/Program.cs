@@ -23,8 +23,10 @@ public static class Program
     static int Main(string[] args)
     {
         // Steps are read as they come, so a person can type them one at a time.
+        bool client = args.Length > 0 && args[0] == "--client";
+        if (client) args = args[1..];
         var lines = args.Length > 0 ? File.ReadLines(args[0]) : ReadSteps();
-        Load();
+        Load(client);
         foreach (var raw in lines)
         {
             var line = raw.Trim();
@@ -42,33 +44,49 @@ public static class Program
     static float F(string s) => float.Parse(s, CultureInfo.InvariantCulture);
     static Vector3 At(string[] w, int i) => new Vector3(F(w[i]), F(w[i + 1]), F(w[i + 2]));
 
-    // Loads the plugin as the mod loader and the game do, and starts a run with a MICRO player.
-    public static void Load()
+    // Loads the plugin as the mod loader and the game do, and starts a run with a MICRO player. As a
+    // client, the stage, the run, the enemies and the player's body belong to a server in this
+    // process, and the person plays through the client's copies.
+    public static void Load(bool client = false)
     {
         Chainloader.Load<Plugin>();
         ContentManager.LoadContent();
         RoR2Application.Loaded();
         NetworkServer.active = true;
-        var ground = new GameObject("ground") { layer = LayerIndex.world.intVal };
-        var box = ground.AddComponent<BoxCollider>(); box.center = new Vector3(0, -.5f, 0); box.size = new Vector3(400, 1, 400);
-        new GameObject("Run").AddComponent<Run>();
         var survivor = ContentManager.allLoadedContentPacks.SelectMany(p => p.survivorDefs).Single(s => s.cachedName == "MICRO");
-        var master = new GameObject("PlayerMaster").AddComponent<CharacterMaster>();
-        master.gameObject.AddComponent<Inventory>(); master.bodyPrefab = survivor.bodyPrefab;
-        var user = new GameObject("NetworkUser").AddComponent<NetworkUser>();
-        master.gameObject.AddComponent<PlayerCharacterMasterController>().networkUser = user;
+        CharacterMaster master = null; NetworkUser user = null; CharacterBody body = null;
+        Engine.OnServer(() =>
+        {
+            var ground = new GameObject("ground") { layer = LayerIndex.world.intVal };
+            var box = ground.AddComponent<BoxCollider>(); box.center = new Vector3(0, -.5f, 0); box.size = new Vector3(400, 1, 400);
+            new GameObject("Run").AddComponent<Run>();
+            master = new GameObject("PlayerMaster").AddComponent<CharacterMaster>();
+            master.gameObject.AddComponent<Inventory>(); master.bodyPrefab = survivor.bodyPrefab;
+            user = new GameObject("NetworkUser").AddComponent<NetworkUser>();
+            master.gameObject.AddComponent<PlayerCharacterMasterController>().networkUser = user;
+            user.master = master;
+        });
         var camera = new GameObject("Camera").AddComponent<Camera>();
         var rig = camera.gameObject.AddComponent<CameraRigController>(); rig.sceneCam = camera;
-        user.master = master; user.localUser = new LocalUser { currentNetworkUser = user, cameraRigController = rig };
+        Engine.Frame();
+        if (client)
+        {
+            user.connectionToClient = LocalClient.Connect();
+            NetworkManager.singleton = new GameObject("NetworkManager").AddComponent<NetworkManager>();
+            NetworkManager.singleton.client = LocalClient.client;
+            Engine.OnServer(() => { NetworkServer.Spawn(master.gameObject); NetworkServer.Spawn(user.gameObject); });
+            user = LocalClient.Copy(user);
+        }
+        user.localUser = new LocalUser { currentNetworkUser = user, cameraRigController = rig };
         NetworkUser.localPlayers.Add(user);
-        player = master.SpawnBody(Vector3.zero, Quaternion.identity);
-        rig.target = player.gameObject; actor = player;
-        player.teamComponent.teamIndex = TeamIndex.Player;
+        Engine.OnServer(() => body = master.SpawnBody(Vector3.zero, Quaternion.identity));
+        player = actor = client ? LocalClient.Copy(body) : body;
+        rig.target = player.gameObject;
         Engine.Frame();
     }
 
     // An enemy or boss: a body with health and a hurt box, on the monster team.
-    public static void Enemy(string name, Vector3 position, float health, bool boss)
+    public static void Enemy(string name, Vector3 position, float health, bool boss) => Engine.OnServer(() =>
     {
         var enemy = new GameObject(name);
         enemy.transform.position = position;
@@ -82,27 +100,31 @@ public static class Program
         var collider = hurt.gameObject.AddComponent<BoxCollider>(); collider.size = new Vector3(1, 2, 1);
         NetworkServer.Spawn(enemy);
         placed[name] = enemy;
-    }
+    });
 
     // The game's own robot on the player's side, to compare its weapons with MICRO's.
     public static CharacterBody Robot(string name, Vector3 position)
     {
-        var master = new GameObject(name + " master").AddComponent<CharacterMaster>();
-        master.gameObject.AddComponent<Inventory>();
-        master.bodyPrefab = RoR2.GameAssets.Find("RoR2/Base/Toolbot/ToolbotBody.prefab") as GameObject;
-        var body = master.SpawnBody(position, Quaternion.identity);
-        body.gameObject.name = name; body.teamComponent.teamIndex = TeamIndex.Player;
-        placed[name] = body.gameObject;
+        CharacterBody body = null;
+        Engine.OnServer(() =>
+        {
+            var master = new GameObject(name + " master").AddComponent<CharacterMaster>();
+            master.gameObject.AddComponent<Inventory>();
+            master.bodyPrefab = RoR2.GameAssets.Find("RoR2/Base/Toolbot/ToolbotBody.prefab") as GameObject;
+            body = master.SpawnBody(position, Quaternion.identity);
+            body.gameObject.name = name; body.teamComponent.teamIndex = TeamIndex.Player;
+            placed[name] = body.gameObject;
+        });
         return body;
     }
 
-    static void Interactable(string name, string label, Vector3 position, CostTypeIndex cost = CostTypeIndex.None)
+    static void Interactable(string name, string label, Vector3 position, CostTypeIndex cost = CostTypeIndex.None) => Engine.OnServer(() =>
     {
         var thing = new GameObject(name); thing.transform.position = position;
         var purchase = thing.AddComponent<PurchaseInteraction>(); purchase.costType = cost;
         if (label != null) { purchase.displayNameToken = "EXAMPLE_" + name.ToUpperInvariant(); Language.strings[purchase.displayNameToken] = label; }
         placed[name] = thing;
-    }
+    });
 
     static GenericSkill Skill(string slot) => slot switch
     {
@@ -160,6 +182,12 @@ public static class Program
             case "click": GUI.Click(new Vector2(F(w[1]), F(w[2]))); Engine.Frame(); break;
             case "point": Input.mousePosition = new Vector3(F(w[1]), Screen.height - F(w[2])); Engine.Frame(); break;
             case "wait": Wait(F(w[1])); break;
+            // Another player's client asks the server to act for MICRO's body (message 29210, MicroRequest).
+            case "intrude":
+                var intruder = new NetworkClient(); intruder.ConnectLocal(2);
+                var owned = player.GetComponent<MicroController>();
+                intruder.Send(29210, new MicroRequest { Body = owned.netId, Round = owned.Round, Action = (int)Enum.Parse<MicroAction>(w[1], true) });
+                Engine.Frame(); break;
             case "print": Print(w[1], w.Length > 2 ? w[2] : null); break;
             default: throw new ArgumentException("unknown step " + w[0]);
         }
@@ -174,7 +202,8 @@ public static class Program
                 var controller = player.GetComponent<MicroController>();
                 Console.WriteLine("  phase " + controller.Phase + (controller.Game != null ? ", game " + controller.Game.Kind : "") + (controller.Scrolling ? ", scrolling" : "")); break;
             case "bodies":
-                foreach (var body in UnityEngine.Object.FindObjectsOfType<CharacterBody>())
+                var bodies = new CharacterBody[0]; Engine.OnServer(() => bodies = UnityEngine.Object.FindObjectsOfType<CharacterBody>());
+                foreach (var body in bodies)
                     Console.WriteLine($"  {body.name}: health {body.healthComponent.health:0.##}/{body.healthComponent.fullHealth:0.##} at {body.transform.position}{string.Concat(body.Buffs.Select(b => ", buff " + b.name))}"); break;
             case "items":
                 var inventory = actor.inventory;

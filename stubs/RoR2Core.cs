@@ -112,7 +112,7 @@ namespace RoR2
             On.RoR2.CharacterMotor.isColliderValid.Wrap<On.RoR2.CharacterMotor.orig_IsColliderValidForCollisions>((s, c) => c && !c.isTrigger && c.gameObject != s.gameObject, (h, o) => (s, c) => h(o, s, c))(this, collider);
     }
     public sealed class CharacterDirection : MonoBehaviour { public Vector3 forward { get => transform.forward; set { value.y = 0; if (value.sqrMagnitude > 1e-6f) transform.forward = value; } } }
-    public sealed class InputBankTest : MonoBehaviour
+    public sealed class InputBankTest : MonoBehaviour, ISyncedFromOwner
     {
         public Vector3 aimDirection = Vector3.forward, moveVector;
         public Vector3 aimOrigin => transform.position + Vector3.up * 1.5f;
@@ -176,7 +176,8 @@ namespace RoR2
     }
     public sealed class NetworkStateMachine : NetworkBehaviour { [SerializeField] private EntityStateMachine[] stateMachines = new EntityStateMachine[0]; }
 
-    public sealed class GenericSkill : MonoBehaviour
+    // The owner's client runs its skills and chooses their variants (its loadout).
+    public sealed class GenericSkill : MonoBehaviour, ISyncedFromOwner
     {
         [SerializeField] private SkillFamily _skillFamily;
         public string skillName;

@@ -23,15 +23,22 @@ namespace RoR2
     public sealed class CharacterMaster : NetworkBehaviour
     {
         public GameObject bodyPrefab; public uint money;
-        CharacterBody body;
+        GameObject body;
+        // Synced to clients by its network id, as the game does.
+        public GameObject bodyInstanceObject { get => body; set { body = value; SetDirtyBit(1); } }
+        public override bool OnSerialize(NetworkWriter writer, bool initialState) { writer.Write(body ? body.GetComponent<NetworkIdentity>().netId : default); return true; }
+        public override void OnDeserialize(NetworkReader reader, bool initialState) => body = ClientScene.FindLocalObject(reader.ReadNetworkId());
         public Inventory inventory => GetComponent<Inventory>();
-        public CharacterBody GetBody() => body;
-        // Makes a live body from the prefab at a point, owned by this master.
+        public CharacterBody GetBody() => bodyInstanceObject ? bodyInstanceObject.GetComponent<CharacterBody>() : null;
+        // Makes a live body from the prefab at a point, owned by this master (and controlled by its
+        // player's client, if it has one).
         public CharacterBody SpawnBody(Vector3 position, Quaternion rotation)
         {
             var made = UnityEngine.Object.Instantiate(bodyPrefab, position, rotation);
-            body = made.GetComponent<CharacterBody>(); body.master = this;
-            NetworkServer.Spawn(made);
+            bodyInstanceObject = made; var body = made.GetComponent<CharacterBody>(); body.master = this;
+            var player = GetComponent<PlayerCharacterMasterController>();
+            if (player && player.networkUser && player.networkUser.connectionToClient != null) NetworkServer.SpawnWithClientAuthority(made, player.networkUser.connectionToClient);
+            else NetworkServer.Spawn(made);
             return body;
         }
     }
@@ -165,8 +172,9 @@ namespace RoR2
 
     public static class TeleportHelper
     {
-        public static void TeleportGameObject(GameObject g, Vector3 position) => g.transform.position = position;
-        public static void TeleportBody(CharacterBody body, Vector3 footPosition) => body.transform.position = footPosition;
+        // A body its player's client controls is moved on that client as well.
+        public static void TeleportGameObject(GameObject g, Vector3 position) { g.transform.position = position; if (LocalClient.Copy(g) is { } copy) copy.transform.position = position; }
+        public static void TeleportBody(CharacterBody body, Vector3 footPosition) => TeleportGameObject(body.gameObject, footPosition);
     }
 
     public static class Util

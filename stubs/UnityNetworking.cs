@@ -50,7 +50,8 @@ namespace UnityEngine.Networking
     }
     public delegate void NetworkMessageDelegate(NetworkMessage message);
 
-    // One end of a loopback link; Send delivers to the handler table of the other end's side.
+    // One end of a loopback link; Send delivers to the handler table of the other end's side. While
+    // a client plays in this process, what it sends reaches the server at the end of the frame.
     public class NetworkConnection
     {
         public int connectionId; internal Dictionary<short, NetworkMessageDelegate> remoteHandlers; internal NetworkConnection peer;
@@ -58,7 +59,9 @@ namespace UnityEngine.Networking
         {
             var writer = new NetworkWriter(); message.Serialize(writer);
             if (remoteHandlers == null || !remoteHandlers.TryGetValue(msgType, out var handler)) return false;
-            handler(new NetworkMessage { msgType = msgType, conn = peer, reader = new NetworkReader(writer.ToArray()) });
+            var delivered = new NetworkMessage { msgType = msgType, conn = peer, reader = new NetworkReader(writer.ToArray()) };
+            if (Engine.split && remoteHandlers == NetworkServer.handlers) LocalClient.inbox.Enqueue(() => handler(delivered));
+            else handler(delivered);
             return true;
         }
     }
@@ -76,6 +79,14 @@ namespace UnityEngine.Networking
             var identity = go.GetComponent<NetworkIdentity>() ?? go.AddComponent<NetworkIdentity>();
             if (identity.netId.Value == 0) identity.netId = new NetworkInstanceId(++nextId);
             objects[identity.netId.Value] = identity;
+            LocalClient.Replicate(identity);
+        }
+        // Spawns an object that the client at the other end of the connection controls.
+        public static void SpawnWithClientAuthority(GameObject go, NetworkConnection conn)
+        {
+            var identity = go.GetComponent<NetworkIdentity>() ?? go.AddComponent<NetworkIdentity>();
+            identity.owner = identity.connectionToClient = conn; identity.hasAuthority = false;
+            Spawn(go);
         }
         public static GameObject FindLocalObject(NetworkInstanceId id) => objects.TryGetValue(id.Value, out var i) && i ? i.gameObject : null;
     }
@@ -100,6 +111,79 @@ namespace UnityEngine.Networking
     public sealed class NetworkIdentity : MonoBehaviour
     {
         public NetworkInstanceId netId; public bool hasAuthority = true; public NetworkConnection connectionToClient;
+        internal NetworkConnection owner;
+    }
+    public static class ClientScene { public static GameObject FindLocalObject(NetworkInstanceId id) => LocalClient.Find(id); }
+    // Marks state whose public fields the owning client sends to the server each frame.
+    public interface ISyncedFromOwner { }
+
+    // A client in this process. It gets a copy of each object the server spawns, in a world of its
+    // own, and each frame the server's changed state (OnSerialize to OnDeserialize) and positions go
+    // down to the copies, and the owner's positions and ISyncedFromOwner state go up.
+    public static class LocalClient
+    {
+        static readonly List<(NetworkIdentity server, NetworkIdentity client)> pairs = new List<(NetworkIdentity, NetworkIdentity)>();
+        static readonly Dictionary<Object, Object> copies = new Dictionary<Object, Object>();
+        internal static readonly Queue<Action> inbox = new Queue<Action>();
+        public static NetworkClient client { get; private set; }
+        // Connects a client and makes it the side this process plays; returns the server's end.
+        public static NetworkConnection Connect()
+        {
+            client = new NetworkClient(); var server = client.ConnectLocal(1);
+            Engine.split = true; Engine.world = 2; NetworkServer.active = false;
+            foreach (var identity in NetworkServer.objects.Values.ToArray()) Replicate(identity);
+            return server;
+        }
+        internal static GameObject Find(NetworkInstanceId id) => pairs.FirstOrDefault(p => p.server && p.server.netId.Value == id.Value).client?.gameObject;
+        // The client's copy of a server object.
+        public static T Copy<T>(T serverObject) where T : Object => copies.TryGetValue(serverObject, out var copy) ? (T)copy : null;
+        internal static void Replicate(NetworkIdentity source)
+        {
+            if (client == null || pairs.Any(p => p.server == source)) return;
+            var (world, active) = (Engine.world, NetworkServer.active); Engine.world = 2; NetworkServer.active = false;
+            try
+            {
+                var map = new Dictionary<Object, Object>();
+                var copy = GameObject.Clone(source.gameObject, null, map, true); copy.name = source.gameObject.name;
+                foreach (var pair in map) copies[pair.Key] = pair.Value;
+                var replica = copy.GetComponent<NetworkIdentity>(); replica.hasAuthority = source.owner != null;
+                pairs.Add((source, replica));
+                foreach (var c in copies.Values.OfType<Component>()) GameObject.Relink(c, copies);
+                Send(source, replica, true);
+            }
+            finally { Engine.world = world; NetworkServer.active = active; }
+        }
+        static void Send(NetworkIdentity from, NetworkIdentity to, bool initial)
+        {
+            var source = from.GetComponents<NetworkBehaviour>(); var target = to.GetComponents<NetworkBehaviour>();
+            for (int i = 0; i < source.Length; i++)
+            {
+                if (!initial && source[i].syncVarDirtyBits == 0) continue;
+                var writer = new NetworkWriter(); source[i].OnSerialize(writer, initial); source[i].ClearAllDirtyBits();
+                try { target[i].OnDeserialize(new NetworkReader(writer.ToArray()), initial); }
+                catch (Exception e) { Debug.LogException(e); }
+            }
+        }
+        internal static void SyncDown()
+        {
+            foreach (var (server, copy) in pairs.ToArray())
+            {
+                if (!server) { if (copy) Object.Destroy(copy.gameObject); pairs.Remove((server, copy)); continue; }
+                if (server.owner == null) { copy.transform.position = server.transform.position; copy.transform.rotation = server.transform.rotation; }
+                Send(server, copy, false);
+            }
+        }
+        internal static void SyncUp()
+        {
+            foreach (var (server, copy) in pairs.Where(p => p.server && p.client && p.server.owner != null))
+            {
+                server.transform.position = copy.transform.position; server.transform.rotation = copy.transform.rotation;
+                foreach (var (mine, theirs) in copy.GetComponents<ISyncedFromOwner>().Zip(server.GetComponents<ISyncedFromOwner>(), (a, b) => (a, b)))
+                    foreach (var f in mine.GetType().GetFields(System.Reflection.BindingFlags.Instance | System.Reflection.BindingFlags.Public))
+                        f.SetValue(theirs, f.GetValue(mine));
+            }
+            while (inbox.Count > 0) Engine.OnServer(inbox.Dequeue());
+        }
     }
     public class NetworkBehaviour : MonoBehaviour
     {

@@ -60,6 +60,9 @@ namespace UnityEngine
         internal readonly List<Component> components = new List<Component>();
         // Prefabs are assets: they are never ticked and their components are not woken.
         internal bool isPrefab;
+        // Whose object this is once a client runs in this process: 0 the process's own, 1 the
+        // server's, 2 the client's copies.
+        internal int world = Engine.world;
         bool active = true;
         public int layer;
         public GameObject() : this("New Game Object") { }
@@ -128,6 +131,13 @@ namespace UnityEngine
                 if (!copy.isPrefab) copy.WakeAll();
             }
             return copy;
+        }
+        // Points references to objects that have copies at those copies.
+        internal static void Relink(Component c, Dictionary<Object, Object> copies)
+        {
+            for (var t = c.GetType(); t != null && t != typeof(Component); t = t.BaseType)
+                foreach (var f in t.GetFields(BindingFlags.Instance | BindingFlags.Public | BindingFlags.NonPublic | BindingFlags.DeclaredOnly))
+                    if (!f.IsInitOnly && f.GetValue(c) is Object o && copies.TryGetValue(o, out var copy) && f.FieldType.IsInstanceOfType(copy)) f.SetValue(c, copy);
         }
         internal void WakeAll() { if (activeInHierarchy) foreach (var g in Hierarchy().ToArray()) if (g.activeInHierarchy) foreach (var b in g.components.OfType<Behaviour>().ToArray()) b.Wake(); }
         static void CopyFields(object from, object to, Dictionary<Object, Object> map)
@@ -264,7 +274,17 @@ namespace UnityEngine
         public static bool buildingPrefabs;
         static float fixedDebt;
         static readonly Dictionary<(Type, string), MethodInfo> methods = new Dictionary<(Type, string), MethodInfo>();
-        internal static IEnumerable<GameObject> Live() { all.RemoveAll(g => g.destroyed); return all.Where(g => !g.isPrefab).ToArray(); }
+        // With a client in this process (split), the server's objects and the client's run and are
+        // seen apart; the process's own objects belong to the client.
+        internal static bool split;
+        internal static int world;
+        internal static IEnumerable<GameObject> Live() { all.RemoveAll(g => g.destroyed); return all.Where(g => !g.isPrefab && (!split || g.world == world || world == 2 && g.world == 0)).ToArray(); }
+        // Runs an action as the server: its objects, and NetworkServer.active.
+        public static void OnServer(Action action)
+        {
+            var (was, active) = (world, Networking.NetworkServer.active); world = 1; Networking.NetworkServer.active = true;
+            try { action(); } finally { world = was; Networking.NetworkServer.active = active; }
+        }
         internal static void Send(Behaviour b, string message)
         {
             var type = b.GetType();
@@ -285,6 +305,17 @@ namespace UnityEngine
         // Runs one frame of the given length in seconds.
         public static void Frame(float seconds = .02f)
         {
+            if (!split) { Run(seconds, true); return; }
+            var (debt, fixedTime, unscaled, frames) = (fixedDebt, Time.fixedTime, Time.unscaledTime, Time.frameCount);
+            OnServer(() => Run(seconds, false));
+            Networking.LocalClient.SyncDown();
+            (fixedDebt, Time.fixedTime, Time.unscaledTime, Time.frameCount) = (debt, fixedTime, unscaled, frames);
+            Run(seconds, true);
+            Networking.LocalClient.SyncUp();
+        }
+        // One side's frame; the last side draws the GUI and ends the frame's input.
+        static void Run(float seconds, bool last)
+        {
             foreach (var b in Running()) if (!b.started) { b.started = true; Send(b, "Start"); }
             fixedDebt += seconds;
             while (fixedDebt >= Time.fixedDeltaTime - 1e-6f)
@@ -296,8 +327,7 @@ namespace UnityEngine
             }
             Time.deltaTime = Time.unscaledDeltaTime = seconds; Time.unscaledTime += seconds; Time.frameCount++;
             Each("Update"); Each("LateUpdate");
-            GUI.Frame(() => Each("OnGUI"));
-            Input.EndFrame();
+            if (last) { GUI.Frame(() => Each("OnGUI")); Input.EndFrame(); }
             Flush();
         }
         public static void Flush() { foreach (var o in destroyQueue.ToArray()) o.Kill(); destroyQueue.Clear(); }

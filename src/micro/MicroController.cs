@@ -189,6 +189,8 @@ public sealed class MicroController : NetworkBehaviour {
 			return;
 		}
 		if(Time.fixedTime >= equipmentAt) { equipmentAt = Time.fixedTime + .25f; MicroEquipment.Ensure(Body); }
+		// Clients are told when the stage cooldown runs out.
+		if(StageCooldown > 0f && stageReady <= Time.fixedTime) Sync();
 		StageCooldown = Mathf.Max(0f, stageReady - Time.fixedTime);
 		if(Phase == MicroPhase.Prompt && Time.fixedTime >= phaseAt) { Phase = MicroPhase.Playing; Sync(); }
 		if(Phase == MicroPhase.Playing && Game != null) {

@@ -23,7 +23,7 @@ public class AuthoredTests
         player.inputBank.aimDirection = (enemy.transform.position + Vector3.up - player.inputBank.aimOrigin).normalized;
         var controller = player.GetComponent<MicroController>();
         // Rounds are dealt until the deck deals the authored game (once in each bag of 15); others are closed.
-        for (int round = 0; round < 30 && controller.Game?.CustomRound == null; round++)
+        for (int round = 0; round < 30 && (round == 0 || controller.Game.CustomRound == null); round++)
         {
             if (controller.Busy) { MicroNetwork.Send(controller, (int)MicroAction.Close); World.Frames(1.5f); }
             Time.fixedTime += 30;

@@ -57,7 +57,12 @@ public class BrowseTests
         Assert.False(rig.hasOverride);
         Assert.InRange(controller.StageCooldown, 14.8f, 15f);
         Assert.False(player.skillLocator.special.IsReady());
-        World.Frames(15);
+        // Clients hear of the cooldown once more, when it runs out.
+        controller.ClearAllDirtyBits();
+        World.Frames(14.8f);
+        Assert.Equal(0u, controller.syncVarDirtyBits);
+        World.Frames(.2f);
+        Assert.NotEqual(0u, controller.syncVarDirtyBits);
         Assert.True(player.skillLocator.special.IsReady());
         World.Do("variant attack");
     }
