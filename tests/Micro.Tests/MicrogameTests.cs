@@ -85,6 +85,8 @@ public class MicrogameTests
             controller.Phase = MicroPhase.Playing;
             World.Frames(.02f);
             Assert.Contains($"label {Microgames.Title(kind)} at (155, 84, 640, 24)", GUI.Drawn);
+            // The cursor is drawn last: a missing image would have stopped the overlay before it.
+            Assert.StartsWith("image EthranetCursor", GUI.Drawn.Last());
         }
         controller.Game.Finish(false);
         World.Frames(2);
