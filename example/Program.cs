@@ -22,10 +22,11 @@ public static class Program
 
     static int Main(string[] args)
     {
-        // Steps are read as they come, so a person can type them one at a time.
         bool client = args.Length > 0 && args[0] == "--client";
         if (client) args = args[1..];
-        var lines = args.Length > 0 ? File.ReadLines(args[0]) : ReadSteps();
+        // Typed steps are read as they come, and one that cannot be done ends only a script.
+        bool typed = args.Length == 0;
+        var lines = typed ? ReadSteps() : File.ReadLines(args[0]);
         Load(client);
         foreach (var raw in lines)
         {
@@ -34,7 +35,7 @@ public static class Program
             Console.WriteLine("> " + line);
             try { Step(line.Split(' ', StringSplitOptions.RemoveEmptyEntries)); }
             catch (Exception e) when (e is FormatException || e is IndexOutOfRangeException || e is KeyNotFoundException || e is ArgumentException)
-            { Console.WriteLine("cannot do that: " + e.Message); return 1; }
+            { Console.WriteLine("cannot do that: " + e.Message); if (!typed) return 1; }
         }
         return 0;
     }
