@@ -175,8 +175,9 @@ public static class Program
                 Engine.Frame(); break;
             case "key":
                 Input.Press(Enum.Parse<KeyCode>(w[1]));
-                // Escape opens the game's pause screen.
-                if (w[1] == "Escape") RoR2.UI.PauseScreenController.InstantiatePauseScreen(false);
+                // Escape opens the game's pause screen (here it is said and closed again at once).
+                if (w[1] == "Escape" && RoR2.UI.PauseScreenController.InstantiatePauseScreen(false) is { } pause)
+                { Console.WriteLine("the pause screen opens"); UnityEngine.Object.Destroy(pause); }
                 Engine.Frame(); Input.Release(Enum.Parse<KeyCode>(w[1])); break;
             case "hold": Input.Press(Enum.Parse<KeyCode>(w[1])); break;
             case "release": Input.Release(Enum.Parse<KeyCode>(w[1])); break;
