@@ -1,5 +1,4 @@
 using System;
-using System.Collections.Generic;
 using System.Linq;
 using Xunit;
 
@@ -17,14 +16,13 @@ public class BoardRulesTests
     public void TaipeiMatchesItsOnlyPairAmongTheFreeTiles()
     {
         var won = Session(MicrogameKind.Taipei);
-        int[] free = { 0, 2, 3, 5 };
-        var pair = free.Where(i => free.Count(j => won.Tiles[j] == won.Tiles[i]) == 2).ToArray();
+        var pair = World.TaipeiPair(won.Tiles);
         Play(won, 1, 4, pair[0]);
         Assert.Equal(pair[0], won.Selected);
         Play(won, pair[1]);
         AssertResult(true, won);
         var lost = Session(MicrogameKind.Taipei);
-        Play(lost, pair[0], free.First(i => !pair.Contains(i)));
+        Play(lost, pair[0], new[] { 0, 2, 3, 5 }.First(i => !pair.Contains(i)));
         AssertResult(false, lost);
     }
 
@@ -32,9 +30,8 @@ public class BoardRulesTests
     public void TutsTombPairsTheTwoCardsThatMakeThirteen()
     {
         var won = Session(MicrogameKind.Tut);
-        var cards = won.Tomb.Cards;
-        int a = Enumerable.Range(3, 3).First(i => Enumerable.Range(3, 3).Any(j => j != i && cards[i] + cards[j] == 13));
-        int b = Enumerable.Range(3, 3).First(j => j != a && cards[a] + cards[j] == 13);
+        var cards = World.Pair(won.Tomb.Cards, new[] { 3, 4, 5 }, (x, y) => x + y == 13);
+        int a = cards[0], b = cards[1];
         int decoy = 12 - a - b;
         Play(won, 0, a, a, a, b);
         AssertResult(true, won);
@@ -140,29 +137,10 @@ public class BoardRulesTests
         AssertResult(false, wrongColor);
     }
 
-    // Moves found by trying each direction from every reachable state, replayed on a fresh board.
-    static int[] Search(Func<int[], (int outcome, string state)> replay)
-    {
-        var queue = new Queue<int[]>(new[] { Array.Empty<int>() });
-        var seen = new HashSet<string>();
-        while (queue.Count > 0)
-        {
-            var moves = queue.Dequeue();
-            for (int direction = 0; direction < 4; direction++)
-            {
-                var next = moves.Append(direction).ToArray();
-                var (outcome, state) = replay(next);
-                if (outcome > 0) return next;
-                if (seen.Add(state)) queue.Enqueue(next);
-            }
-        }
-        throw new InvalidOperationException("no way out");
-    }
-
     [Fact]
     public void ChipsWalksOverTheKeyThroughTheDoorToTheExitAndLosesOnlyOnTime()
     {
-        var path = Search(moves => { var b = new ChipsBoard(5); int r = 0; foreach (var m in moves) r = b.Move(m); return (r, $"{b.X},{b.Y},{b.HasKey}"); });
+        var path = World.ChipsPath(5);
         var probe = new ChipsBoard(5);
         foreach (var m in path) probe.Move(m);
         Assert.True(probe.HasKey && probe.DoorOpen);

@@ -43,10 +43,9 @@ public class ClientTests
         Assert.EndsWith("phase Playing, game Taipei", shown.Last());
         // The six tiles the pair is found among, drawn 64 apart from x = 288 at y = 381.
         var tiles = shown.Select(l => Regex.Match(l, @"image tp_(\d+) at \((\d+), 381,")).Where(m => m.Success)
-            .ToDictionary(m => (int.Parse(m.Groups[2].Value) - 288) / 64, m => m.Groups[1].Value);
-        int[] free = { 0, 2, 3, 5 };
-        var pair = free.Where(i => free.Count(j => tiles[j] == tiles[i]) == 2).ToArray();
-        Assert.Equal(2, pair.Length);
+            .ToDictionary(m => (int.Parse(m.Groups[2].Value) - 288) / 64, m => int.Parse(m.Groups[1].Value));
+        var pair = World.TaipeiPair(Enumerable.Range(0, 6).Select(i => tiles[i]).ToArray());
+        Assert.Equal(2, new[] { 0, 2, 3, 5 }.Count(i => tiles[i] == tiles[pair[0]]));
         var after = client.Do($"click {317 + pair[0] * 64} 410", "wait 0.1", $"click {317 + pair[1] * 64} 410", "wait 0.7", "print sounds", "print bodies");
         Assert.EndsWith("phase Success, game Taipei", after.Last());
         Assert.Contains("  played MICRO wave 250ms", after);
@@ -105,9 +104,7 @@ public class ClientTests
     {
         World.Ensure();
         var replica = new GameObject("replica").AddComponent<MicroController>();
-        var tiles = new GameSession(MicrogameKind.Taipei, 31, 7, 1).Tiles;
-        int[] free = { 0, 2, 3, 5 };
-        var pair = free.Where(i => free.Count(j => tiles[j] == tiles[i]) == 2).ToArray();
+        var pair = World.TaipeiPair(new GameSession(MicrogameKind.Taipei, 31, 7, 1).Tiles);
         replica.OnDeserialize(new NetworkReader(Snapshot(inputs: new[] { (3, pair[0]), (9, pair[1]) })), false);
         Assert.Equal(20, replica.Game.Tick);
         Assert.True(replica.Game.Won);

@@ -34,8 +34,7 @@ public class MicrogameTests
         Assert.Equal(MicroPhase.Playing, controller.Phase);
         Assert.Contains("label Taipei at (155, 84, 640, 24)", GUI.Drawn);
         AudioSource.Played.Clear();
-        var tiles = controller.Game.Tiles;
-        var pair = new[] { 0, 2, 3, 5 }.Where(i => new[] { 0, 2, 3, 5 }.Count(j => tiles[j] == tiles[i]) == 2).ToArray();
+        var pair = World.TaipeiPair(controller.Game.Tiles);
         // The six tiles are drawn 64 apart from x = 288 at y = 381, each 58 square.
         foreach (var tile in pair) { World.Do($"click {317 + tile * 64} 410"); World.Frames(.1f); }
         World.Frames(.6f);

@@ -1,5 +1,4 @@
 using System;
-using System.Collections.Generic;
 using System.Linq;
 using UnityEngine;
 using Xunit;
@@ -28,21 +27,17 @@ public class PlayTests
         World.Frames(.02f);
     }
 
-    static int[] Pair(int[] values, IEnumerable<int> among, Func<int, int, bool> match) =>
-        among.SelectMany(a => among.Where(b => b != a && match(values[a], values[b])).Select(b => new[] { a, b })).First();
-
     // The inputs that win (or, with win false, lose) each kind's round.
     static void Play(MicrogameKind kind, bool win)
     {
-        int[] free = { 0, 2, 3, 5 };
         switch (kind)
         {
             case MicrogameKind.Taipei:
-                var pair = Pair(game.Tiles, free, (a, b) => a == b);
-                foreach (var i in win ? pair : new[] { pair[0], free.First(i => !pair.Contains(i)) }) Click(317 + i * 64, 410);
+                var pair = World.TaipeiPair(game.Tiles);
+                foreach (var i in win ? pair : new[] { pair[0], new[] { 0, 2, 3, 5 }.First(i => !pair.Contains(i)) }) Click(317 + i * 64, 410);
                 break;
             case MicrogameKind.Tut:
-                var cards = Pair(game.Tomb.Cards, new[] { 3, 4, 5 }, (a, b) => a + b == 13);
+                var cards = World.Pair(game.Tomb.Cards, new[] { 3, 4, 5 }, (a, b) => a + b == 13);
                 foreach (var i in win ? cards : new[] { cards[0], 12 - cards[0] - cards[1] }) Click(334 + (i - 3) * 144, 396);
                 break;
             case MicrogameKind.TetraVex:
@@ -105,28 +100,10 @@ public class PlayTests
                 if (win) foreach (var move in game.Rodent.Solution) Key("WDSA"[move].ToString());
                 break;
             case MicrogameKind.Chips:
-                if (win) foreach (var move in ChipsPath(game.GameSeed)) Key("WDSA"[move].ToString());
+                if (win) foreach (var move in World.ChipsPath(game.GameSeed)) Key("WDSA"[move].ToString());
                 break;
         }
         Until(() => game.GameResolved);
-    }
-
-    static int[] ChipsPath(int seed)
-    {
-        var queue = new Queue<int[]>(new[] { Array.Empty<int>() });
-        var seen = new HashSet<string>();
-        while (true)
-        {
-            var moves = queue.Dequeue();
-            for (int direction = 0; direction < 4; direction++)
-            {
-                var next = moves.Append(direction).ToArray();
-                var board = new ChipsBoard(seed); int outcome = 0;
-                foreach (var m in next) outcome = board.Move(m);
-                if (outcome > 0) return next;
-                if (seen.Add($"{board.X},{board.Y},{board.HasKey}")) queue.Enqueue(next);
-            }
-        }
     }
 
     [Fact]
