@@ -17,6 +17,7 @@ using UnityEngine.Networking;
 public static class Program
 {
     public static CharacterBody player, actor;
+    static SurvivorDef survivor;
     public static readonly Dictionary<string, GameObject> placed = new Dictionary<string, GameObject>();
     static int logShown, soundsShown, shotsShown;
 
@@ -54,7 +55,7 @@ public static class Program
         ContentManager.LoadContent();
         RoR2Application.Loaded();
         NetworkServer.active = true;
-        var survivor = ContentManager.allLoadedContentPacks.SelectMany(p => p.survivorDefs).Single(s => s.cachedName == "MICRO");
+        survivor = ContentManager.allLoadedContentPacks.SelectMany(p => p.survivorDefs).Single(s => s.cachedName == "MICRO");
         CharacterMaster master = null; NetworkUser user = null; CharacterBody body = null;
         Engine.OnServer(() =>
         {
@@ -163,7 +164,6 @@ public static class Program
             // The character select shows the survivor's display on a pad in the lobby.
             case "lobby":
                 var pad = new GameObject("lobby pad"); pad.transform.position = new Vector3(0, 0, -300);
-                var survivor = ContentManager.allLoadedContentPacks.SelectMany(p => p.survivorDefs).Single(s => s.cachedName == "MICRO");
                 placed["display"] = UnityEngine.Object.Instantiate(survivor.displayPrefab, pad.transform); placed["display"].name = "MICRO display";
                 Engine.Frame(); break;
             case "as": actor = w[1] == "player" ? player : placed[w[1]].GetComponent<CharacterBody>(); break;

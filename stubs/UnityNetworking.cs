@@ -140,8 +140,7 @@ namespace UnityEngine.Networking
         internal static void Replicate(NetworkIdentity source)
         {
             if (client == null || pairs.Any(p => p.server == source)) return;
-            var (world, active) = (Engine.world, NetworkServer.active); Engine.world = 2; NetworkServer.active = false;
-            try
+            Engine.In(2, () =>
             {
                 var map = new Dictionary<Object, Object>();
                 var copy = GameObject.Clone(source.gameObject, null, map, true); copy.name = source.gameObject.name;
@@ -150,8 +149,7 @@ namespace UnityEngine.Networking
                 pairs.Add((source, replica));
                 foreach (var c in copies.Values.OfType<Component>()) GameObject.Relink(c, copies);
                 Send(source, replica, true);
-            }
-            finally { Engine.world = world; NetworkServer.active = active; }
+            });
         }
         static void Send(NetworkIdentity from, NetworkIdentity to, bool initial)
         {

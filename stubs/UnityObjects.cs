@@ -280,9 +280,11 @@ namespace UnityEngine
         internal static int world;
         internal static IEnumerable<GameObject> Live() { all.RemoveAll(g => g.destroyed); return all.Where(g => !g.isPrefab && (!split || g.world == world || world == 2 && g.world == 0)).ToArray(); }
         // Runs an action as the server: its objects, and NetworkServer.active.
-        public static void OnServer(Action action)
+        public static void OnServer(Action action) => In(1, action);
+        // Runs an action in a world: its objects, and NetworkServer.active unless it is the client's.
+        internal static void In(int side, Action action)
         {
-            var (was, active) = (world, Networking.NetworkServer.active); world = 1; Networking.NetworkServer.active = true;
+            var (was, active) = (world, Networking.NetworkServer.active); world = side; Networking.NetworkServer.active = side != 2;
             try { action(); } finally { world = was; Networking.NetworkServer.active = active; }
         }
         internal static void Send(Behaviour b, string message)
