@@ -200,6 +200,7 @@ public static class Program
         switch (what)
         {
             case "overlay": foreach (var line in GUI.Drawn) Console.WriteLine("  " + line); break;
+            case "fills": foreach (var line in GUI.Filled) Console.WriteLine("  " + line); break;
             case "phase":
                 var controller = player.GetComponent<MicroController>();
                 Console.WriteLine("  phase " + controller.Phase + (controller.Game != null ? ", game " + controller.Game.Kind : "") + (controller.Scrolling ? ", scrolling" : "")); break;

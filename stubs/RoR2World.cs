@@ -42,7 +42,20 @@ namespace RoR2
             return body;
         }
     }
-    public sealed class PlayerCharacterMasterController : NetworkBehaviour { public NetworkUser networkUser; }
+    // The game's part of a local player's input: each frame the held W/A/S/D walk the body the
+    // player controls (W +z, D +x, as the start's camera faces +z), unless the desktop has taken the
+    // input.
+    public sealed class PlayerCharacterMasterController : NetworkBehaviour
+    {
+        public NetworkUser networkUser;
+        void Update()
+        {
+            var body = networkUser && networkUser.localUser != null ? networkUser.localUser.cachedBody : null;
+            if (!body || !body.hasAuthority || !body.inputBank) return;
+            body.inputBank.moveVector = EthranetExplorer.DesktopInputScope.Open > 0 ? Vector3.zero : new Vector3(Key(KeyCode.D) - Key(KeyCode.A), 0, Key(KeyCode.W) - Key(KeyCode.S)).normalized;
+        }
+        static int Key(KeyCode key) => Input.GetKey(key) ? 1 : 0;
+    }
     public sealed class LocalUser
     {
         public CharacterBody cachedBody => currentNetworkUser && currentNetworkUser.master ? currentNetworkUser.master.GetBody() : null;

@@ -1,6 +1,7 @@
 // Stand-in for the game engine's immediate-mode GUI (UnityEngine.GUI): it draws nothing, and
 // records each label and image drawn in a frame, in order and in the 960 by 540 space the mod lays
-// out, so that a test or the example can read the overlay. Clicks queued with GUI.Click reach
+// out, and apart from them each rectangle filled with the plain white texture in GUI.color, so that
+// a test or the example can read the overlay. Clicks queued with GUI.Click reach
 // OnGUI as MouseDown events before the frame's repaint.
 using System;
 using System.Collections.Generic;
@@ -35,6 +36,9 @@ namespace UnityEngine
         // What the last frame drew: "label TEXT at RECT" and "image NAME at RECT".
         public static readonly List<string> Drawn = new List<string>();
         static readonly List<string> drawing = new List<string>();
+        // What the last frame filled: "fill #RRGGBB at RECT", with ", alpha A" where A is below 1.
+        public static readonly List<string> Filled = new List<string>();
+        static readonly List<string> filling = new List<string>();
         static readonly Queue<(Vector2 point, int button)> clicks = new Queue<(Vector2, int)>();
         // Queues a click at a point of the screen, in GUI coordinates (origin at the top left).
         public static void Click(Vector2 point, int button = 0) => clicks.Enqueue((point, button));
@@ -50,11 +54,12 @@ namespace UnityEngine
                 var (point, button) = clicks.Dequeue();
                 Input.mousePosition = new Vector3(point.x, Screen.height - point.y);
                 Event.current = new Event { type = EventType.MouseDown, button = button, mousePosition = point };
-                onGUI(); drawing.Clear();
+                onGUI(); drawing.Clear(); filling.Clear();
             }
             Event.current = new Event { type = EventType.Repaint };
             onGUI();
             Drawn.Clear(); Drawn.AddRange(drawing); drawing.Clear();
+            Filled.Clear(); Filled.AddRange(filling); filling.Clear();
         }
         public static void Label(Rect rect, string text) { if (Event.current.type == EventType.Repaint) drawing.Add("label " + text.Replace("\n", "\\n") + " at " + At(rect)); }
         public static void Label(Rect rect, string text, GUIStyle style) => Label(rect, text);
@@ -62,8 +67,11 @@ namespace UnityEngine
         public static void DrawTexture(Rect rect, Texture image, ScaleMode mode)
         {
             if (!image) throw new NullReferenceException("GUI.DrawTexture: no texture");
-            if (Event.current.type == EventType.Repaint && image != Texture2D.whiteTexture) drawing.Add("image " + (image.name == "" ? "unnamed" : image.name) + " at " + At(rect));
+            if (Event.current.type != EventType.Repaint) return;
+            if (image != Texture2D.whiteTexture) drawing.Add("image " + (image.name == "" ? "unnamed" : image.name) + " at " + At(rect));
+            else filling.Add($"fill #{Hex(color.r)}{Hex(color.g)}{Hex(color.b)} at {At(rect)}{(color.a < 1 ? $", alpha {color.a:0.##}" : "")}");
         }
+        static string Hex(float channel) => Mathf.RoundToInt(Mathf.Clamp01(channel) * 255).ToString("X2");
         public static void DrawTextureWithTexCoords(Rect rect, Texture image, Rect coords) => DrawTexture(rect, image);
     }
 }

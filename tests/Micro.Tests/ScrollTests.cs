@@ -50,6 +50,27 @@ public class ScrollTests
     }
 
     [Fact]
+    public void HoldingDSteersTheDashTowardsPlusX()
+    {
+        World.Ensure();
+        World.Do("as player");
+        World.Frames(7);
+        var was = player.transform.position;
+        var start = player.transform.position = new Vector3(-150, 0, 150);
+        World.Do("aim -150 1 300");
+        World.Do("skill utility");
+        World.Do("hold D");
+        World.Frames(.5f);
+        World.Do("release D");
+        Assert.Equal(Vector3.right, controller.ScrollVelocity.normalized);
+        var moved = player.transform.position - start;
+        Assert.True(moved.x > 5 * moved.z, $"moved {moved}");
+        World.Frames(3);
+        Assert.False(controller.Scrolling);
+        player.transform.position = was;
+    }
+
+    [Fact]
     public void PassesCountOnlyNewEnemiesTouchedWhileMoving()
     {
         var tracker = new ScrollPassTracker();
