@@ -1,8 +1,8 @@
 // Stand-in for the game engine's immediate-mode GUI (UnityEngine.GUI): it draws nothing, and
 // records each label and image drawn in a frame, in order and in the 960 by 540 space the mod lays
 // out, and apart from them each rectangle filled with the plain white texture in GUI.color, so that
-// a test or the example can read the overlay. Clicks queued with GUI.Click reach
-// OnGUI as MouseDown events before the frame's repaint.
+// a test or the example can read the overlay. Clicks queued with GUI.Click reach OnGUI as MouseDown
+// events before the frame's repaint.
 using System;
 using System.Collections.Generic;
 using System.Linq;
@@ -54,7 +54,7 @@ namespace UnityEngine
                 var (point, button) = clicks.Dequeue();
                 Input.mousePosition = new Vector3(point.x, Screen.height - point.y);
                 Event.current = new Event { type = EventType.MouseDown, button = button, mousePosition = point };
-                onGUI(); drawing.Clear(); filling.Clear();
+                onGUI(); drawing.Clear();
             }
             Event.current = new Event { type = EventType.Repaint };
             onGUI();
