@@ -114,12 +114,12 @@ namespace EthranetExplorer
     public static class Ethranet
     {
         public static EquipmentIndex PortableComputerIndex = (EquipmentIndex)100;
-        static readonly HashSet<CharacterBody> browsing = new HashSet<CharacterBody>(), protectedBodies = new HashSet<CharacterBody>();
+        static readonly HashSet<CharacterBody> protectedBodies = new HashSet<CharacterBody>();
         static Sprite icon;
         public static Sprite ComputerIcon => icon ? icon : icon = Sprite.Create(new Texture2D(32, 32) { name = "EthranetComputerIcon" }, new Rect(0, 0, 32, 32), new Vector2(.5f, .5f));
         public static IEnumerator EnsureAssets() { yield return null; }
-        public static bool IsBrowsing(CharacterBody body) => body && browsing.Contains(body);
-        public static void SetBrowsing(CharacterBody body, bool value) { if (value) browsing.Add(body); else browsing.Remove(body); }
+        // EthranetExplorer's own browser is not part of this stand-in, so no body browses in it.
+        public static bool IsBrowsing(CharacterBody body) => false;
         public static bool HasUtilityProtection(CharacterBody body) => body && protectedBodies.Contains(body);
         public static void SetUtilityProtection(CharacterBody body, bool value) { if (!body) return; if (value) protectedBodies.Add(body); else protectedBodies.Remove(body); }
         // A box-shaped computer: a mesh filter and a renderer under the parent.

@@ -45,14 +45,12 @@ namespace RoR2
         public TeamComponent teamComponent => GetComponent<TeamComponent>();
         public HealthComponent healthComponent => GetComponent<HealthComponent>();
         public ModelLocator modelLocator => GetComponent<ModelLocator>();
-        public EquipmentSlot equipmentSlot => GetComponent<EquipmentSlot>();
         public Inventory inventory => master ? master.inventory : null;
         public Vector3 footPosition => transform.position;
         public Vector3 corePosition => transform.position + Vector3.up;
         public Rigidbody rigidbody => GetComponent<Rigidbody>();
         void Start() { RecalculateStats(); onBodyStartGlobal?.Invoke(this); }
         public void RecalculateStats() => moveSpeed = baseMoveSpeed * (isSprinting ? 1.45f : 1);
-        public bool HasBuff(BuffDef buff) => Buffs.Contains(buff);
         [MethodImpl(MethodImplOptions.NoInlining)]
         public void AddBuff(BuffDef buff) => On.RoR2.CharacterBody.addBuff.Wrap<On.RoR2.CharacterBody.orig_AddBuff_BuffDef>((s, b) => s.Buffs.Add(b), (h, o) => (s, b) => h(o, s, b))(this, buff);
         [MethodImpl(MethodImplOptions.NoInlining)]
@@ -168,7 +166,6 @@ namespace RoR2
             if (state != null && state.GetMinimumInterruptPriority() > priority) return false;
             SetNextState(next); return true;
         }
-        public bool IsInMainState() => state != null && state.GetType() == mainStateType.stateType;
         void FixedUpdate() { if (nextState != null) SetState(nextState); state?.FixedUpdate(); if (nextState != null) SetState(nextState); }
         void Update() => state?.Update();
         void OnDestroy() => state?.OnExit();
@@ -280,7 +277,7 @@ namespace EntityStates
         }
         public Animator ModelAnimator => GetModelAnimator();
     }
-    public class BaseState : EntityState { public float attackSpeedStat = 1; public float damageStat => characterBody ? characterBody.damage : 0; public float critStat => characterBody ? characterBody.crit : 0; }
+    public class BaseState : EntityState { public float damageStat => characterBody ? characterBody.damage : 0; }
     public class BaseSkillState : BaseState, ISkillState { public GenericSkill activatorSkillSlot { get; set; } }
     public class Idle : EntityState { }
     public class GenericCharacterMain : BaseState

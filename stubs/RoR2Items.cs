@@ -45,17 +45,16 @@ namespace RoR2
 
     public sealed class Inventory : NetworkBehaviour
     {
-        readonly Dictionary<ItemIndex, int> permanent = new Dictionary<ItemIndex, int>(), temporary = new Dictionary<ItemIndex, int>();
+        readonly Dictionary<ItemIndex, int> permanent = new Dictionary<ItemIndex, int>();
         EquipmentState[][] sets = { new[] { EquipmentState.empty } };
         readonly List<byte> activeSet = new List<byte> { 0 };
         public bool inventoryDisabled;
         // The item that grants each extra equipment set, as the game's Coupler-like items do.
         public static ItemDef extraSetItem;
         public int GetItemCountPermanent(ItemIndex index) => permanent.TryGetValue(index, out var n) ? n : 0;
-        public int GetItemCountTotal(ItemIndex index) => GetItemCountPermanent(index) + (temporary.TryGetValue(index, out var n) ? n : 0);
+        public int GetItemCountTotal(ItemIndex index) => GetItemCountPermanent(index);
         public int GetItemCountEffective(ItemIndex index) => inventoryDisabled ? 0 : GetItemCountTotal(index);
         public void GiveItemPermanent(ItemIndex index, int count = 1) { permanent[index] = GetItemCountPermanent(index) + count; RecalculateEquipmentSetsServer(); }
-        public void GiveItemTemp(ItemIndex index, int count = 1) => temporary[index] = (temporary.TryGetValue(index, out var n) ? n : 0) + count;
         public IEnumerable<(ItemIndex item, int count)> Items => permanent.Where(p => p.Value > 0).Select(p => (p.Key, p.Value));
         public byte equipmentSetCount { [MethodImpl(MethodImplOptions.NoInlining)] get => (byte)sets.Length; }
         // Sets the number of equipment sets from the count of items that grant one: one set, plus one

@@ -241,11 +241,6 @@ namespace RoR2.Projectile
     }
 }
 
-
-
-
-
-
 namespace RoR2.ConVar { public abstract class BaseConVar { } }
 namespace RoR2.Navigation { public sealed class NodeGraph { } }
 namespace RoR2.Networking { public sealed class NetworkManagerSystem { } }

@@ -26,7 +26,6 @@ namespace UnityEngine
         static Texture2D white;
         public static Texture2D whiteTexture { get { if (!white) { white = new Texture2D(4, 4) { name = "white" }; for (int i = 0; i < 16; i++) white.pixels[i] = Color.white; } return white; } }
         public void SetPixel(int x, int y, Color c) { if (x >= 0 && y >= 0 && x < width && y < height) pixels[x + y * width] = c; }
-        public Color GetPixel(int x, int y) => pixels[Mathf.Clamp(x, 0, width - 1) + Mathf.Clamp(y, 0, height - 1) * width];
         public void Apply() { }
         // Reads a PNG's size from its header and its name from a tEXt "Title" chunk, where it has one.
         internal bool Load(byte[] data)
@@ -166,7 +165,6 @@ namespace UnityEngine
     public sealed class Camera : Behaviour
     {
         public Rect pixelRect => new Rect(0, 0, Screen.width, Screen.height);
-        public float fieldOfView = 60;
         public static Camera main => Object.FindObjectOfType<Camera>();
     }
 
@@ -203,8 +201,6 @@ namespace UnityEngine
         float until;
         public bool isPlaying => clip && Time.unscaledTime < until;
         public void Play() { if (!clip) return; until = Time.unscaledTime + clip.length; Played.Add(clip.name); }
-        public void PlayOneShot(AudioClip c, float v = 1) { clip = c; volume = v; Play(); }
-        public void Stop() => until = 0;
     }
 }
 

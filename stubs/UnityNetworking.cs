@@ -188,7 +188,6 @@ namespace UnityEngine.Networking
         NetworkIdentity Identity => GetComponent<NetworkIdentity>();
         public NetworkInstanceId netId => Identity ? Identity.netId : default;
         public bool hasAuthority => Identity ? Identity.hasAuthority : true;
-        public bool isServer => NetworkServer.active;
         public NetworkConnection connectionToClient => Identity ? Identity.connectionToClient : null;
         public uint syncVarDirtyBits { get; private set; }
         public void SetDirtyBit(uint bits) => syncVarDirtyBits |= bits;
@@ -203,10 +202,8 @@ namespace UnityEngine.SceneManagement
     public struct Scene { public int handle; public string name; }
     public static class SceneManager
     {
-        static Scene active = new Scene { handle = 1, name = "stage" };
+        static readonly Scene active = new Scene { handle = 1, name = "stage" };
         public static Scene GetActiveScene() => active;
-        // Leaves the current scene: every scene object is destroyed and a new scene begins.
-        public static void LoadScene(string name) { Engine.Reset(); active = new Scene { handle = active.handle + 1, name = name }; }
     }
 }
 

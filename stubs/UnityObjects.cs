@@ -202,7 +202,6 @@ namespace UnityEngine
                 Engine.Send(this, value ? "OnEnable" : "OnDisable");
             }
         }
-        public bool isActiveAndEnabled => on && gameObject.activeInHierarchy;
         internal void Wake()
         {
             if (destroyed) return;
@@ -211,11 +210,7 @@ namespace UnityEngine
         }
     }
 
-    public class MonoBehaviour : Behaviour
-    {
-        public Coroutine StartCoroutine(IEnumerator routine) { while (routine.MoveNext()) { } return new Coroutine(); }
-    }
-    public sealed class Coroutine { }
+    public class MonoBehaviour : Behaviour { }
 
     public sealed class Transform : Component, IEnumerable
     {
@@ -225,8 +220,6 @@ namespace UnityEngine
         public Quaternion localRotation = Quaternion.identity;
         public Vector3 localScale = Vector3.one;
         public Transform parent { get => parentTransform; set => SetParent(value, true); }
-        public int childCount => Children.Count;
-        public Transform GetChild(int i) => Children[i];
         public Transform root => parentTransform ? parentTransform.root : this;
         public IEnumerator GetEnumerator() => Children.ToList().GetEnumerator();
         public void SetParent(Transform p, bool worldPositionStays = true)
@@ -259,7 +252,7 @@ namespace UnityEngine
 
     public static class Time
     {
-        public static float time, fixedTime, unscaledTime, deltaTime = .02f, fixedDeltaTime = .02f, unscaledDeltaTime = .02f, timeScale = 1;
+        public static float time, fixedTime, unscaledTime, deltaTime = .02f, fixedDeltaTime = .02f, unscaledDeltaTime = .02f;
         public static int frameCount;
     }
 
@@ -333,8 +326,6 @@ namespace UnityEngine
             Flush();
         }
         public static void Flush() { foreach (var o in destroyQueue.ToArray()) o.Kill(); destroyQueue.Clear(); }
-        // Forgets every object: a new scene.
-        public static void Reset() { foreach (var g in all.ToArray()) if (!g.isPrefab && !g.transform.parent) g.Kill(); Flush(); all.RemoveAll(g => g.destroyed); }
     }
 
     public static class Debug

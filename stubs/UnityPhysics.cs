@@ -86,7 +86,5 @@ namespace UnityEngine
             Colliders(layerMask, triggers).Where(c => Enumerable.Range(0, 17).Any(i => Distance(c.bounds, Vector3.Lerp(point0, point1, i / 16f)) < radius)).ToArray();
         public static bool CheckCapsule(Vector3 start, Vector3 end, float radius, int layerMask, QueryTriggerInteraction triggers = QueryTriggerInteraction.UseGlobal) =>
             OverlapCapsule(start, end, radius, layerMask, triggers).Length > 0;
-        public static Collider[] OverlapSphere(Vector3 center, float radius, int layerMask, QueryTriggerInteraction triggers = QueryTriggerInteraction.UseGlobal) =>
-            OverlapCapsule(center, center, radius, layerMask, triggers);
     }
 }
