@@ -130,7 +130,7 @@ namespace RoR2
     public sealed class SkinDefParams : ScriptableObject
     {
         public struct MeshReplacement { public Renderer renderer; public Mesh mesh; }
-        public struct GameObjectActivation { public GameObject gameObject; public bool shouldActivate; }
+        public struct GameObjectActivation { }
         public struct ProjectileGhostReplacement { }
         public struct MinionSkinReplacement { }
         public CharacterModel.RendererInfo[] rendererInfos; public MeshReplacement[] meshReplacements; public GameObjectActivation[] gameObjectActivations;
@@ -280,6 +280,7 @@ namespace EntityStates
     public class BaseState : EntityState { public float damageStat => characterBody ? characterBody.damage : 0; }
     public class BaseSkillState : BaseState, ISkillState { public GenericSkill activatorSkillSlot { get; set; } }
     public class Idle : EntityState { }
+    public class BaseCharacterMain : BaseState { }
     public class GenericCharacterMain : BaseState
     {
         public override void FixedUpdate() { base.FixedUpdate(); if (isAuthority && inputBank && characterMotor) characterMotor.moveDirection = inputBank.moveVector; }
@@ -359,11 +360,6 @@ namespace EntityStates.Toolbot
         public override void FixedUpdate() { base.FixedUpdate(); if (isAuthority && fixedAge >= baseDuration) outer.SetNextStateToMain(); }
         public override void OnExit() { if (characterBody) characterBody.RemoveBuff(RoR2Content.Buffs.ArmorBoost); base.OnExit(); }
     }
-}
-
-namespace EntityStates
-{
-    public class BaseCharacterMain : BaseState { }
 }
 
 // The game keeps its child locator outside its namespace.
