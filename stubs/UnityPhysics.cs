@@ -31,7 +31,6 @@ namespace UnityEngine
         }
     }
     public sealed class BoxCollider : Collider { public Vector3 center, size = Vector3.one; internal override Vector3 LocalSize => size; internal override Vector3 LocalCenter => center; }
-    public sealed class SphereCollider : Collider { public Vector3 center; public float radius = .5f; internal override Vector3 LocalSize => Vector3.one * radius * 2; internal override Vector3 LocalCenter => center; }
     public sealed class CapsuleCollider : Collider
     {
         public Vector3 center; public float radius = .5f, height = 2;
