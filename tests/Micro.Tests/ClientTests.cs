@@ -34,7 +34,8 @@ public class ClientTests
         using var client = new Client();
         client.Do("enemy lemurian 0 0 20 80", "aim lemurian", "variant attack");
         List<string> shown = null;
-        for (int round = 0; round < 16; round++)
+        // Taipei comes once in each bag of at most 15 games, so two bags deal it.
+        for (int round = 0; round < 30; round++)
         {
             shown = client.Do("skill special", "wait 1.2", "print overlay");
             if (shown.Last().Contains("game Taipei")) break;

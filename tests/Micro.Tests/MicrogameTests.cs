@@ -10,15 +10,18 @@ public class MicrogameTests
     static MicroController controller => Program.player.GetComponent<MicroController>();
 
     // Challenges the aimed enemy until the deck deals Taipei; other games are closed with Escape.
+    // Taipei comes once in each bag of 15 games and earlier tests may have dealt it from this bag,
+    // so the next bag is dealt too. A challenge refused while the special recharges leaves the last
+    // round's game in place, so the phase is checked as well.
     static void ChallengeUntilTaipei(string enemy)
     {
         World.Do("aim " + enemy);
         World.Do("variant attack");
-        for (int round = 0; round < 16; round++)
+        for (int round = 0; round < 30; round++)
         {
             World.Do("skill special");
             World.Frames(1.2f);
-            if (controller.Game.Kind == MicrogameKind.Taipei) return;
+            if (controller.Phase == MicroPhase.Playing && controller.Game.Kind == MicrogameKind.Taipei) return;
             World.Do("key Escape");
             World.Frames(31);
         }
