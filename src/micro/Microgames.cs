@@ -3,8 +3,8 @@ using System.Collections.Generic;
 namespace Micro {
     public static class Microgames { public static MicrogameKind[] Active = { MicrogameKind.Taipei, MicrogameKind.Tetris, MicrogameKind.Tut, MicrogameKind.TetraVex, MicrogameKind.SkiFree, MicrogameKind.PipeDream, MicrogameKind.Rodent, MicrogameKind.Minesweeper, MicrogameKind.Chips, MicrogameKind.Golf, MicrogameKind.Blackjack, MicrogameKind.Pinball, MicrogameKind.StartMenu, MicrogameKind.Paint };
         /// <summary>
-        /// Appending replaces the array, but a deck built earlier keeps a bag sized to the old
-        /// length and fills it only from the first entries.
+        /// Appending replaces the array; a deck built earlier takes the new length when it next
+        /// fills its bag.
         /// </summary>
         internal static void AddAuthored(MicrogameKind[] kinds) { var list = new List<MicrogameKind>(Active); list.AddRange(kinds); Active = list.ToArray(); }
         /// <summary>
@@ -20,9 +20,9 @@ namespace Micro {
     public sealed class MicrogameDeck {
         readonly Random random;
         /// <summary>
-        /// The bag length is fixed when the deck is constructed.
+        /// The bag takes the active games' count again each time it is filled.
         /// </summary>
-        readonly MicrogameKind[] bag = new MicrogameKind[Microgames.Active.Length];
+        MicrogameKind[] bag = new MicrogameKind[Microgames.Active.Length];
         int remaining;
         MicrogameKind last;
         bool dealt;
@@ -56,6 +56,7 @@ namespace Micro {
             MicrogameKind game;
             do {
                 if (remaining == 0) {
+                    if (bag.Length != Microgames.Active.Length) bag = new MicrogameKind[Microgames.Active.Length];
                     for (int i = 0; i < bag.Length; i++) bag[i] = Microgames.Active[i];
                     for (int i = bag.Length - 1; i > 0; i--) {
                         int j = random.Next(i + 1);

@@ -42,6 +42,12 @@ public class RulesTests
         var hidden = active.Skip(2).Select(k => (int)(byte)k).ToArray();
         Assert.All(Enumerable.Range(0, 10).Select(_ => excluding.NextHidden(hidden)), k => Assert.Contains(k, active.Take(2)));
         Assert.Throws<ArgumentException>(() => excluding.NextHidden(active.Skip(1).Select(k => (int)(byte)k).ToArray()));
+
+        // A game added after the deck was built is dealt from its next bag on.
+        var added = (MicrogameKind)250;
+        Microgames.AddAuthored(new[] { added });
+        try { Assert.Contains(added, Enumerable.Range(0, active.Length * 2 + 1).Select(_ => deck.Next())); }
+        finally { Microgames.Active = active; }
     }
 
     [Fact]
