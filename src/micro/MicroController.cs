@@ -141,7 +141,7 @@ public sealed class MicroController : NetworkBehaviour {
 		// Checks 24 points around the object: the first 12 at radius+2 and the next 12 at
 		// radius+4, every 30 degrees, casting down from 12 units up.
 		for(int r=0;r<24;r++){
-			float a=r*Mathf.PI/12f;
+			float a=(r%12)*Mathf.PI/6f;
 			// A hit counts only on ground flatter than about 49 degrees with a clear capsule above
 			// it.
 			if(Physics.Raycast(center+new Vector3(Mathf.Sin(a),0f,Mathf.Cos(a))*(radius+2f+(r>=12?2:0))+Vector3.up*12f,Vector3.down,out var hit,40f,LayerIndex.world.mask,QueryTriggerInteraction.Ignore)&&hit.normal.y>.65f&&!Physics.CheckCapsule(hit.point+Vector3.up*(radius+.2f),hit.point+Vector3.up*(radius+1.5f),radius,LayerIndex.world.mask,QueryTriggerInteraction.Ignore)){
