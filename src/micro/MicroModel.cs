@@ -78,7 +78,7 @@ namespace Micro {
         }
         meshes.Add(limbs); renderer.sharedMesh = limbs; renderer.sharedMaterials = Enumerable.Repeat(ghost, Math.Max(1, mesh.subMeshCount)).ToArray();
         // The weapon arm is mirrored from the first renderer that has bone weights only.
-        if (!rightNail) {
+        if (!rightNail && !rightSpear) {
           rightNail = MirrorArm(renderer, mesh, names, "nailgun", ghost);
           rightSpear = MirrorArm(renderer, mesh, names, "speargun", ghost);
         }
