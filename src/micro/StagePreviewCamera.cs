@@ -42,8 +42,9 @@ internal sealed class StagePreviewCamera : RoR2.ICameraStateProvider, System.IDi
         preview.position = target + offset;
         preview.rotation = RoR2.Util.QuaternionSafeLookRotation(target - preview.position);
         preview.fov = original.fov;
-        // The override is taken only once; later Focus calls just move the preview.
-        if (!active)
+        // The override is taken once, and again after another provider took it; later Focus calls
+        // just move the preview.
+        if (!active || !rig.IsOverrideCam(this))
         {
             active = true;
             rig.SetOverrideCam(this, 0.2f);
