@@ -367,6 +367,8 @@ namespace Micro {
             On.EntityStates.GenericBulletBaseState.OnEnter -= BulletEnter;
             if (cursorEffect) UnityEngine.Object.Destroy(cursorEffect);
             if (toolbarEffect) UnityEngine.Object.Destroy(toolbarEffect);
+            if (templates) UnityEngine.Object.Destroy(templates);
+            if (toolbarSprite) UnityEngine.Object.Destroy(toolbarSprite.texture);
         }
     }
 
