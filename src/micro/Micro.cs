@@ -401,7 +401,7 @@ public sealed class BrowseState:BaseSkillState
         var controller=GetComponent<MicroController>();
         // The server acts directly. A client with authority sends a request code instead.
         if(NetworkServer.active)controller.OpenMenu();
-        else if(isAuthority)MicroNetwork.Send(controller,-3000);
+        else if(isAuthority)MicroNetwork.Send(controller,(int)MicroAction.Open);
         // The skill state ends at once. The menu or attack runs outside it.
         if(isAuthority)outer.SetNextStateToMain();
     }
@@ -413,7 +413,7 @@ public sealed class AttackState:BaseSkillState
         base.OnEnter();
         var controller=GetComponent<MicroController>();
         if(NetworkServer.active)controller.BeginAttack();
-        else if(isAuthority)MicroNetwork.Send(controller,-3001);
+        else if(isAuthority)MicroNetwork.Send(controller,(int)MicroAction.Attack);
         if(isAuthority)outer.SetNextStateToMain();
     }
 }

@@ -599,9 +599,8 @@ namespace Micro
         }
         private static UnityEngine.GameObject Pause(On.RoR2.UI.PauseScreenController.orig_InstantiatePauseScreen orig,bool minimal)
         {
-            // Escape while busy sends a close (-1) and returns null, so no pause screen is
-            // created.
-            if(local&&local.Busy){Send(-1);return null;}
+            // Escape while busy sends a close and returns null, so no pause screen is created.
+            if(local&&local.Busy){Send((int)MicroAction.Close);return null;}
             return orig(minimal);
         }
         private static MicroController local;
@@ -722,7 +721,7 @@ namespace Micro
                     Label(new Rect(180,351,600,30),"BROWSE",text);
                     if(Button(new Rect(190,394,280,60),pointer,actor.StageCooldown>0?"BROWSE STAGE\n"+Mathf.CeilToInt(actor.StageCooldown)+"s":"BROWSE STAGE",actor.StageCooldown<=0))Send(0);
                     if(Button(new Rect(490,394,280,60),pointer,"BROWSE ETHRANET"))Send(1);
-                    if(Button(new Rect(320,469,320,35),pointer,"CLOSE"))Send(-1);
+                    if(Button(new Rect(320,469,320,35),pointer,"CLOSE"))Send((int)MicroAction.Close);
                 }
                 else if(actor.Phase==MicroPhase.Stage)
                 {
@@ -742,13 +741,13 @@ namespace Micro
                             hovered=actor.Keys[i];
                             preview.Focus(actor.PreviewPoints[i]);
                         }
-                        // Entries send 100 + key. Paging uses -2001 and -2002, and close uses -1.
+                        // Entries send 100 + key; paging and close send their MicroAction codes.
                         if(Button(rect,pointer,actor.Labels[i]))Send(100+actor.Keys[i]);
                     }
                     if(actor.Labels.Length==0)GameText(new Rect(180,351,600,50),"NO INTERACTABLES IN THIS STAGE",16);
-                    if(Button(new Rect(140,467,160,34),pointer,"<",actor.Page>0))Send(-2001);
-                    if(Button(new Rect(660,467,160,34),pointer,">",actor.Page+1<actor.Pages))Send(-2002);
-                    if(Button(new Rect(330,467,300,34),pointer,"CLOSE"))Send(-1);
+                    if(Button(new Rect(140,467,160,34),pointer,"<",actor.Page>0))Send((int)MicroAction.PreviousPage);
+                    if(Button(new Rect(660,467,160,34),pointer,">",actor.Page+1<actor.Pages))Send((int)MicroAction.NextPage);
+                    if(Button(new Rect(330,467,300,34),pointer,"CLOSE"))Send((int)MicroAction.Close);
                     GameText(new Rect(140,502,680,23),actor.Status,12);
                 }
                 else if(actor.Game!=null)
