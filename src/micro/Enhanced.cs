@@ -103,7 +103,7 @@ public sealed class ScrollState : ToolbotDash
             Contacts();
             // Each counted pass through an enemy extends the dash by half a second; passes count
             // only after 0.1 travelled and while actually moving.
-            extraDuration += passes.Sample(touching, travelled >= 0.1f && step > 0.01f) * 0.5f;
+            extraDuration += passes.Sample(touching, travelled >= 0.1f && step > 0.01f) * MicroRules.ScrollPassExtension;
             var move = inputBank ? inputBank.moveVector : Vector3.zero;
             move.y = 0f;
             // Movement input steers the dash; with no input the last direction is kept.
@@ -129,12 +129,12 @@ public sealed class ScrollState : ToolbotDash
         if (characterDirection) characterDirection.forward = direction;
         // One cursor per full 2 units: a gap of 5 leaves cursors at 2 and 4, and last moves 4,
         // carrying the remaining 1 into the next tick.
-        if (NetworkServer.active && gap >= 2f && gap < 30f)
+        if (NetworkServer.active && gap >= MicroRules.ScrollSpacing && gap < 30f)
         {
-            var count = Mathf.FloorToInt(gap / 2f);
+            var count = Mathf.FloorToInt(gap / MicroRules.ScrollSpacing);
             for (var i = 1; i <= count; i++)
-                ScrollTrail.Leave(characterBody, last + (position - last).normalized * (i * 2f));
-            last += (position - last).normalized * (count * 2f);
+                ScrollTrail.Leave(characterBody, last + (position - last).normalized * (i * MicroRules.ScrollSpacing));
+            last += (position - last).normalized * (count * MicroRules.ScrollSpacing);
         }
         else if (!NetworkServer.active || gap >= 30f)
         {

@@ -82,9 +82,9 @@ internal sealed class ScrollTrail : MonoBehaviour
         var trail = gameObject.AddComponent<ScrollTrail>();
         trail.owner = body;
         // Cursors last 3 seconds of fixed time.
-        trail.expires = Time.fixedTime + 3f;
+        trail.expires = Time.fixedTime + MicroRules.ScrollCursorLifetime;
         population++;
-        DigitalWeapons.TrailVisual(body, gameObject.transform.position, 3f);
+        DigitalWeapons.TrailVisual(body, gameObject.transform.position, MicroRules.ScrollCursorLifetime);
     }
 
     private void FixedUpdate()

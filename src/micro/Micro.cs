@@ -372,7 +372,7 @@ public sealed class Plugin:BaseUnityPlugin
         var attack=ScriptableObject.CreateInstance<MicroAttackSkillDef>();
         attack.icon=scroll.icon;attack.activationStateMachineName="Weapon";attack.baseMaxStock=1;attack.requiredStock=1;attack.interruptPriority=InterruptPriority.Skill;attack.mustKeyPress=true;
         attack.name=attack.skillName="MICROMicrogameAttack";attack.skillNameToken="MICRO_ATTACK";attack.skillDescriptionToken="MICRO_ATTACK_DESC";
-        attack.activationState=new SerializableEntityStateType(typeof(AttackState));attack.stockToConsume=1;attack.baseRechargeInterval=30;attack.isCombatSkill=true;pack.skillDefs.Add(attack);
+        attack.activationState=new SerializableEntityStateType(typeof(AttackState));attack.stockToConsume=1;attack.baseRechargeInterval=MicroRules.AttackCooldown;attack.isCombatSkill=true;pack.skillDefs.Add(attack);
         Family(locator.special,"MICROSpecial",new SkillDef[]{attack,utility});
         locator.passiveSkill.enabled=true;locator.passiveSkill.skillNameToken="MICRO_BUILTIN";locator.passiveSkill.skillDescriptionToken="MICRO_BUILTIN_DESC";locator.passiveSkill.icon=Ethranet.ComputerIcon;
         MicroModel.Build(body.GetComponent<ModelLocator>().modelTransform.gameObject,Ghost);

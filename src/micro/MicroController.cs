@@ -126,7 +126,7 @@ public sealed class MicroController : NetworkBehaviour {
 			// Teleport succeeded, so protection ends without returning the body to where browsing
 			// started.
 			EndUtility(false);
-			stageReady = Time.fixedTime + 15f; StageCooldown = 15f; Phase = MicroPhase.None; Round++; Sync();
+			stageReady = Time.fixedTime + MicroRules.TeleportCooldown; StageCooldown = MicroRules.TeleportCooldown; Phase = MicroPhase.None; Round++; Sync();
 		} else if(Phase == MicroPhase.Playing && Game != null && !Game.GameResolved && inputs.Count < 512 && Time.fixedTime >= inputAt) {
 			// Actions below 9900 are limited to one per 0.045 s; actions at 9900 and above skip
 			// the delay.
@@ -173,7 +173,7 @@ public sealed class MicroController : NetworkBehaviour {
 		int count=MicroRules.StagePageLength(stage.Count,Page);
 		Labels=new string[count]; Keys=new int[count]; PreviewPoints=new Vector3[count];
 		// An entry whose object is gone shows the browsing origin as its preview point.
-		for(int i=0;i<count;i++){Keys[i]=Page*4+i;Labels[i]=stage[Keys[i]].Item2;PreviewPoints[i]=stage[Keys[i]].Item1?stage[Keys[i]].Item1.transform.position:utilityOrigin;}
+		for(int i=0;i<count;i++){Keys[i]=Page*MicroRules.StagePageSize+i;Labels[i]=stage[Keys[i]].Item2;PreviewPoints[i]=stage[Keys[i]].Item1?stage[Keys[i]].Item1.transform.position:utilityOrigin;}
 	}
 	void FixedUpdate() {
 		if(!NetworkServer.active) return;
@@ -242,7 +242,7 @@ public sealed class MicroController : NetworkBehaviour {
 		Phase = (MicroPhase)r.ReadByte(); Round = r.ReadUInt32(); StageCooldown = r.ReadSingle(); Status = r.ReadString();
 		// The server pages four entries at a time, so a larger count is rejected before any arrays
 		// are allocated.
-		Page=r.ReadInt32();Pages=r.ReadInt32();int count=r.ReadByte();if(count>4)throw new InvalidOperationException("Oversized stage page");
+		Page=r.ReadInt32();Pages=r.ReadInt32();int count=r.ReadByte();if(count>MicroRules.StagePageSize)throw new InvalidOperationException("Oversized stage page");
 		Keys=new int[count];Labels=new string[count];PreviewPoints=new Vector3[count];
 		for(int i=0;i<count;i++){Keys[i]=r.ReadInt32();Labels[i]=r.ReadString();PreviewPoints[i]=r.ReadVector3();var p=PreviewPoints[i];if(float.IsNaN(p.x)||float.IsInfinity(p.x)||float.IsNaN(p.y)||float.IsInfinity(p.y)||float.IsNaN(p.z)||float.IsInfinity(p.z))throw new InvalidOperationException("Invalid stage preview position");}
 		if(!r.ReadBoolean()){Game=null;return;}
