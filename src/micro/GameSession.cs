@@ -31,11 +31,11 @@ int turns=random.Next(4);bool mirror=random.Next(2)==0;
 int[,] coordinates={{0,4},{1,4},{1,3},{1,2},{1,1},{2,1},{3,1},{4,1},{5,1},{5,2},{4,2},{3,2},{3,3},{3,4},{4,4},{4,3},{5,3},{5,4},{6,4}};
 // Mirror first, then rotate a quarter turn per turn, so the same fixed path lands in one of eight
 // orientations chosen by the seed.
-int[] path=new int[coordinates.GetLength(0)];int Transform(int x,int y){if(mirror)x=6-x;for(int rotation=0;rotation<turns;rotation++){int nextX=6-y,nextY=x;x=nextX;y=nextY;}return x+y*7;}
+int[] path=new int[coordinates.GetLength(0)];int Transform(int x,int y){if(mirror)x=6-x;for(int rotation=0;rotation<turns;rotation++){int nextX=6-y,nextY=x;x=nextX;y=nextY;}return x+y*Width;}
 // Direction bits are 1 up, 2 right, 4 down, 8 left. Any step that is not horizontal or downward is
 // taken as up.
-int Dir(int from,int to){int dx=to%7-from%7,dy=to/7-from/7;if(dx==1)return 2;if(dx==-1)return 8;if(dy==1)return 4;return 1;}
-int External(int index){if(index%7==0)return 8;if(index%7==6)return 2;if(index/7==0)return 1;return 4;}
+int Dir(int from,int to){int dx=to%Width-from%Width,dy=to/Width-from/Width;if(dx==1)return 2;if(dx==-1)return 8;if(dy==1)return 4;return 1;}
+int External(int index){if(index%Width==0)return 8;if(index%Width==6)return 2;if(index/Width==0)return 1;return 4;}
 for(int index=0;index<path.Length;index++)path[index]=Transform(coordinates[index,0],coordinates[index,1]);Start=path[0];End=path[^1];for(int index=0;index<path.Length;index++)Path[path[index]]=true;
 for(int index=0;index<path.Length;index++){if(index>0)Cells[path[index]]|=Dir(path[index],path[index-1]);if(index+1<path.Length)Cells[path[index]]|=Dir(path[index],path[index+1]);}
 // The path ends open onto the board edge, so Start and End show an opening to the outside.
@@ -48,9 +48,9 @@ Required=Pieces[random.Next(Pieces.Length)];var internalOpenings=new List<int>()
 // Filler cells are walked column by column so that the left and upper neighbours are already set.
 // Each one gets the piece that opens into the fewest neighbouring openings, with ties picked
 // evenly at random.
-for(int x=0;x<Width;x++)for(int y=0;y<Height;y++){int index=y+x*7;if(Path[index])continue;int best=int.MaxValue;int tile=Pieces[0];int count=0;foreach(int piece in Pieces){int mismatches=0;
+for(int x=0;x<Width;x++)for(int y=0;y<Height;y++){int index=y+x*Height;if(Path[index])continue;int best=int.MaxValue;int tile=Pieces[0];int count=0;foreach(int piece in Pieces){int mismatches=0;
 if(y>0&&!Path[index-1]&&(piece&8)!=0&&(Cells[index-1]&2)!=0)mismatches++;if(x>0&&!Path[index-Height]&&(piece&1)!=0&&(Cells[index-Height]&4)!=0)mismatches++;if(mismatches<best){best=mismatches;count=0;}if(mismatches==best){count++;if(random.Next(count)==0)tile=piece;}}Cells[index]=tile;}}
-public static bool FacesNearbyBoundary(int index,int piece)=>index%7<=2&&(piece&8)!=0||index%7>=4&&(piece&2)!=0||index/7<=2&&(piece&1)!=0||index/7>=4&&(piece&4)!=0;
+public static bool FacesNearbyBoundary(int index,int piece)=>index%Width<=2&&(piece&8)!=0||index%Width>=4&&(piece&2)!=0||index/Width<=2&&(piece&1)!=0||index/Width>=4&&(piece&4)!=0;
 /// <summary>
 /// Click takes an index into Pieces, not a board cell. A wrong piece loses and an out-of-range
 /// index is ignored.
@@ -79,7 +79,7 @@ bool Free(int x,int y)=>x>=0&&y>=0&&x<Width&&y<Height&&!Walls[x,y]&&(x!=CatX||y!
 /// </summary>
 public int Move(int direction){if(direction<0||direction>3)return 0;int dx=direction==1?1:direction==3?-1:0,dy=direction==2?1:direction==0?-1:0;int rat=X+dx,vertical=Y+dy;if(!Free(rat,vertical))return 0;if(rat==BoxX&&vertical==BoxY){if(!Free(BoxX+dx,BoxY+dy))return 0;BoxX+=dx;BoxY+=dy;}X=rat;Y=vertical;for(int cat=0;cat<4;cat++){int ccx=CatX+(cat==1?1:cat==3?-1:0),cy=CatY+(cat==2?1:cat==0?-1:0);if(Free(ccx,cy)&&(ccx!=BoxX||cy!=BoxY))return 0;}return 1;}}
 public sealed class MineBoard{public const int Width=8,Height=8;public readonly bool[] Mines=new bool[Width*Height],Hidden=new bool[Width*Height],Flagged=new bool[Width*Height];public readonly int[] Clues=new int[Width*Height];
-public MineBoard(int seed){var random=new Random(seed);int hidden=random.Next(5);int turns=random.Next(4);bool mirror=random.Next(2)==0;int Transform(int x,int y){if(mirror)x=7-x;for(int rotation=0;rotation<turns;rotation++){int nextX=7-y,nextY=x;x=nextX;y=nextY;}return x+y*8;}
+public MineBoard(int seed){var random=new Random(seed);int hidden=random.Next(5);int turns=random.Next(4);bool mirror=random.Next(2)==0;int Transform(int x,int y){if(mirror)x=7-x;for(int rotation=0;rotation<turns;rotation++){int nextX=7-y,nextY=x;x=nextX;y=nextY;}return x+y*Width;}
 // Of the five hidden cells on row 4, exactly one is not a mine. Clicking it wins and clicking any
 // other hidden cell loses.
 for(int i=0;i<5;i++){int index=Transform(i+1,4);Hidden[index]=true;bool mined=i!=hidden;Mines[index]=mined;}

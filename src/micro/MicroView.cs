@@ -252,7 +252,7 @@ namespace Micro
             Bevel(new Rect(board.x-4,board.y-4,board.width+8,board.height+8),Color.black,true);
             // Settled cells take their colour from position ((x + y) % 7), not from the piece that
             // left them.
-            for(int y=0;y<20;y++)for(int x=0;x<10;x++) if(actor.Blocks.Filled[x,y])BlockSprite(new Rect(board.x+x*14,board.y+y*14,14,14),(x+y)%7);
+            for(int y=0;y<BlockBoard.Height;y++)for(int x=0;x<BlockBoard.Width;x++) if(actor.Blocks.Filled[x,y])BlockSprite(new Rect(board.x+x*14,board.y+y*14,14,14),(x+y)%7);
             var piece=actor.Falling;
             foreach(var cell in actor.Blocks.Piece(piece.Rotation))
             {
@@ -334,9 +334,9 @@ namespace Micro
             Fill(new Rect(140,130,680,344),new Color(.5f,0,.5f));
             Bevel(new Rect(208,147,267,267),Gray,true);
             PipeBoard pipeBoard=actor.Pipes;
-            for(int y=0;y<7;y++)for(int x=0;x<7;x++)PipeTile(new Rect(212+x*37,151+y*37,37,37),pipeBoard.Cells[x+y*7]);
+            for(int y=0;y<PipeBoard.Height;y++)for(int x=0;x<PipeBoard.Width;x++)PipeTile(new Rect(212+x*37,151+y*37,37,37),pipeBoard.Cells[x+y*PipeBoard.Width]);
             // Missing is a row-major index on a 7-wide grid. For example, 23 is column 2, row 3.
-            Rect missing=new Rect(212+(pipeBoard.Missing%7)*37,151+(pipeBoard.Missing/7)*37,37,37);
+            Rect missing=new Rect(212+(pipeBoard.Missing%PipeBoard.Width)*37,151+(pipeBoard.Missing/PipeBoard.Width)*37,37,37);
             if(actor.GameResolved&&actor.CommittedChoice>=0&&actor.CommittedChoice<PipeBoard.Pieces.Length)PipeTile(missing,PipeBoard.Pieces[actor.CommittedChoice]);
             else {Bevel(missing,Gray,true);GameText(missing,"?",28);}
             Bevel(new Rect(525,147,225,267),Gray); GameText(new Rect(530,153,215,27),"Next Pieces",16);
@@ -395,7 +395,7 @@ namespace Micro
             if(board==null)return;
             Fill(new Rect(140,130,680,344),Gray);
             DiskArt.Draw(new Rect(165,150,257,282),"chips_333");
-            for(int y=0;y<7;y++)for(int x=0;x<7;x++)
+            for(int y=0;y<ChipsBoard.Size;y++)for(int x=0;x<ChipsBoard.Size;x++)
             {
                 Rect rect=new Rect(340+x*38,155+y*38,38,38);
                 // Later checks override earlier ones, so a closed door beats an uncollected key,
@@ -428,8 +428,8 @@ namespace Micro
             Rect MenuRect(float x,float y,float width,float height){return new Rect(desktop.x+x*scaleX,top+y*scaleY,width*scaleX,height*scaleY);}
             if(menu.Open)
             {
-                ArtRegion(MenuRect(0,0,189,444),"startbuttonnormal",new Rect(0,0,189,444));
-                for(int i=0;i<6;i++)
+                ArtRegion(MenuRect(0,0,StartMenuLayout.MenuWidth,StartMenuLayout.MenuHeight),"startbuttonnormal",new Rect(0,0,StartMenuLayout.MenuWidth,StartMenuLayout.MenuHeight));
+                for(int i=0;i<StartMenuBoard.Slots;i++)
                 {
                     Rect rect=MenuRect(25,StartMenuLayout.SlotY(i),162,35);
                     if(i==menu.Target)
@@ -447,7 +447,7 @@ namespace Micro
             }
             // The start button hit box is the bottom-left 36 x 16 of a 640 x 480 layout, scaled to
             // the desktop rect.
-            if(Clicked(new Rect(desktop.x,desktop.y+464*desktop.height/480,36*desktop.width/640,16*desktop.height/480),pointer))Send(0);
+            if(Clicked(new Rect(desktop.x,desktop.y+464*desktop.height/StartMenuLayout.DesktopHeight,36*desktop.width/StartMenuLayout.DesktopWidth,16*desktop.height/StartMenuLayout.DesktopHeight),pointer))Send(0);
             if(actor.GameResolved&&actor.Won)
             {
                 Bevel(new Rect(345,230,390,150),Gray,false);
@@ -511,9 +511,9 @@ namespace Micro
             MineCounter(new Rect(364,155,45,32),4); MineCounter(new Rect(550,155,45,32),Mathf.FloorToInt(actor.Duration-actor.Remaining));
             DiskArt.Draw(new Rect(464,155,32,32),actor.GameResolved?(actor.Won?"mine_face_1":"mine_face_2"):"mine_face_0");
             Bevel(new Rect(board.x-3,board.y-3,board.width+6,board.height+6),Gray,true);
-            for(int y=0;y<8;y++)for(int x=0;x<8;x++)
+            for(int y=0;y<MineBoard.Height;y++)for(int x=0;x<MineBoard.Width;x++)
             {
-                int cell=x+y*8; Rect rect=new Rect(board.x+x*30,board.y+y*30,30,30);
+                int cell=x+y*MineBoard.Width; Rect rect=new Rect(board.x+x*30,board.y+y*30,30,30);
                 // A revealed clue n uses tile 15 - n, and an empty revealed cell uses 15.
                 int resource=actor.Mines.Hidden[cell]?0:actor.Mines.Flagged[cell]?1:actor.Mines.Clues[cell]>0?15-actor.Mines.Clues[cell]:15;
                 // Once resolved, every mine is shown. The clicked mine on a loss gets its own
