@@ -60,7 +60,7 @@ public sealed class RodentBoard{public const int Width=6,Height=5;public int X=1
 public readonly bool[,] Walls=new bool[Width,Height];
 public RodentBoard(int seed){var random=new Random(seed);bool mirrored=random.Next(2)==0;
 Walls[4,1]=Walls[4,3]=Walls[5,2]=true;CatX=4;
-if(mirrored){CatX=Width-1-CatX;for(int x=0;x<Width/2;x++)for(int y=0;y<Height;y++){bool hidden=Walls[x,y];Walls[x,y]=Walls[Width-1-x,y];Walls[Width-1-x,y]=hidden;}}
+if(mirrored){CatX=Width-1-CatX;for(int x=0;x<Width/2;x++)for(int y=0;y<Height;y++){bool swap=Walls[x,y];Walls[x,y]=Walls[Width-1-x,y];Walls[Width-1-x,y]=swap;}}
 // The target and rat are placed again until the shortest push solution takes at most ten moves.
 // This loop has no cap, so it only ends once a solvable layout comes up.
 for(int attempt=0;;attempt++){BoxX=random.Next(1,Width-1);BoxY=random.Next(1,Height-1);bool good=Free(BoxX,BoxY);for(int xx=-1;xx<=1;xx++)for(int yy=-1;yy<=1;yy++)if(Walls[BoxX+xx,BoxY+yy]||(BoxX+xx==CatX&&BoxY+yy==CatY))good=false;// Keep the target away from walls and the cat's starting cell, including
@@ -71,18 +71,18 @@ if(!good)continue;X=random.Next(Width);Y=random.Next(Height);if(!Free(X,Y)||(X==
 /// This is a breadth-first search, so the first move list found is the shortest. The state key
 /// packs rat and box positions into one int, and states at depth 10 are not expanded.
 /// </summary>
-int[]? Solve(){var queue=new Queue<(int Rat,int Vertical,int BoxX,int BoxY,int[] Moves)>();var seen=new HashSet<int>();queue.Enqueue((X,Y,BoxX,BoxY,Array.Empty<int>()));while(queue.Count>0){var state=queue.Dequeue();int key=state.Rat+Width*state.Vertical+Width*Height*(state.BoxX+Width*state.BoxY);if(!seen.Add(key)||state.Moves.Length>=10)continue;for(int direction=0;direction<4;direction++){int dx=direction==1?1:direction==3?-1:0,dy=direction==2?1:direction==0?-1:0;int rat=state.Rat+dx,vertical=state.Vertical+dy,boxX=state.BoxX,boxY=state.BoxY;if(!Free(rat,vertical))continue;if(rat==boxX&&vertical==boxY){boxX+=dx;boxY+=dy;if(!Free(boxX,boxY))continue;}var moves=new int[state.Moves.Length+1];Array.Copy(state.Moves,moves,state.Moves.Length);moves[^1]=direction;if(Math.Abs(boxX-CatX)==1&&boxY==CatY)return moves;queue.Enqueue((rat,vertical,boxX,boxY,moves));}}return null;}
+int[]? Solve(){var queue=new Queue<(int X,int Y,int BoxX,int BoxY,int[] Moves)>();var seen=new HashSet<int>();queue.Enqueue((X,Y,BoxX,BoxY,Array.Empty<int>()));while(queue.Count>0){var state=queue.Dequeue();int key=state.X+Width*state.Y+Width*Height*(state.BoxX+Width*state.BoxY);if(!seen.Add(key)||state.Moves.Length>=10)continue;for(int direction=0;direction<4;direction++){int dx=direction==1?1:direction==3?-1:0,dy=direction==2?1:direction==0?-1:0;int x=state.X+dx,y=state.Y+dy,boxX=state.BoxX,boxY=state.BoxY;if(!Free(x,y))continue;if(x==boxX&&y==boxY){boxX+=dx;boxY+=dy;if(!Free(boxX,boxY))continue;}var moves=new int[state.Moves.Length+1];Array.Copy(state.Moves,moves,state.Moves.Length);moves[^1]=direction;if(Math.Abs(boxX-CatX)==1&&boxY==CatY)return moves;queue.Enqueue((x,y,boxX,boxY,moves));}}return null;}
 bool Free(int x,int y)=>x>=0&&y>=0&&x<Width&&y<Height&&!Walls[x,y]&&(x!=CatX||y!=CatY);
 /// <summary>
 /// The round is won only when none of the cat's four neighbours is an open cell, counting the box
 /// as blocking.
 /// </summary>
-public int Move(int direction){if(direction<0||direction>3)return 0;int dx=direction==1?1:direction==3?-1:0,dy=direction==2?1:direction==0?-1:0;int rat=X+dx,vertical=Y+dy;if(!Free(rat,vertical))return 0;if(rat==BoxX&&vertical==BoxY){if(!Free(BoxX+dx,BoxY+dy))return 0;BoxX+=dx;BoxY+=dy;}X=rat;Y=vertical;for(int cat=0;cat<4;cat++){int ccx=CatX+(cat==1?1:cat==3?-1:0),cy=CatY+(cat==2?1:cat==0?-1:0);if(Free(ccx,cy)&&(ccx!=BoxX||cy!=BoxY))return 0;}return 1;}}
+public int Move(int direction){if(direction<0||direction>3)return 0;int dx=direction==1?1:direction==3?-1:0,dy=direction==2?1:direction==0?-1:0;int x=X+dx,y=Y+dy;if(!Free(x,y))return 0;if(x==BoxX&&y==BoxY){if(!Free(BoxX+dx,BoxY+dy))return 0;BoxX+=dx;BoxY+=dy;}X=x;Y=y;for(int cat=0;cat<4;cat++){int cx=CatX+(cat==1?1:cat==3?-1:0),cy=CatY+(cat==2?1:cat==0?-1:0);if(Free(cx,cy)&&(cx!=BoxX||cy!=BoxY))return 0;}return 1;}}
 public sealed class MineBoard{public const int Width=8,Height=8;public readonly bool[] Mines=new bool[Width*Height],Hidden=new bool[Width*Height],Flagged=new bool[Width*Height];public readonly int[] Clues=new int[Width*Height];
-public MineBoard(int seed){var random=new Random(seed);int hidden=random.Next(5);int turns=random.Next(4);bool mirror=random.Next(2)==0;int Transform(int x,int y){if(mirror)x=7-x;for(int rotation=0;rotation<turns;rotation++){int nextX=7-y,nextY=x;x=nextX;y=nextY;}return x+y*Width;}
+public MineBoard(int seed){var random=new Random(seed);int safe=random.Next(5);int turns=random.Next(4);bool mirror=random.Next(2)==0;int Transform(int x,int y){if(mirror)x=7-x;for(int rotation=0;rotation<turns;rotation++){int nextX=7-y,nextY=x;x=nextX;y=nextY;}return x+y*Width;}
 // Of the five hidden cells on row 4, exactly one is not a mine. Clicking it wins and clicking any
 // other hidden cell loses.
-for(int i=0;i<5;i++){int index=Transform(i+1,4);Hidden[index]=true;bool mined=i!=hidden;Mines[index]=mined;}
+for(int i=0;i<5;i++){int index=Transform(i+1,4);Hidden[index]=true;Mines[index]=i!=safe;}
 // Flagged cells are known mines that give the clues, so the safe cell can be deduced.
 int[,] sure={{0,0},{2,0},{4,0},{6,0},{7,1},{7,7}};for(int i=0;i<6;i++){int index=Transform(sure[i,0],sure[i,1]);Mines[index]=Flagged[index]=true;}
 for(int x=0;x<Width;x++)for(int y=0;y<Height;y++)for(int xx=Math.Max(0,x-1);xx<=Math.Min(7,x+1);xx++)for(int yy=Math.Max(0,y-1);yy<=Math.Min(7,y+1);yy++)if((xx!=x||yy!=y)&&Mines[yy+xx*Width])Clues[y+x*Width]++;}

@@ -133,10 +133,10 @@ public sealed class JezzBoard
         {
             // The wall grows from its start cell toward both ends over BuildSeconds. A ball within
             // 0.42 of the lane and inside the built span, with 0.3 slack, counts as a hit.
-            float a=Horizontal?X(i,elapsed):Y(i,elapsed),b=Horizontal?Y(i,elapsed):X(i,elapsed),c=Horizontal?Column:Row,max=Horizontal?Width:Height,lane=Horizontal?Row:Column;
+            float along=Horizontal?X(i,elapsed):Y(i,elapsed),across=Horizontal?Y(i,elapsed):X(i,elapsed),start=Horizontal?Column:Row,max=Horizontal?Width:Height,lane=Horizontal?Row:Column;
             // The collision flag is never cleared, so a hit during building still fails the game
             // after the wall finishes.
-            if(Math.Abs(b-lane)<.42f&&a>=c*(1-progress)-.3f&&a<=c+(max-c)*progress+.3f)collision=true;
+            if(Math.Abs(across-lane)<.42f&&along>=start*(1-progress)-.3f&&along<=start+(max-start)*progress+.3f)collision=true;
         }
         if(progress<1)return 0;
         float left=Horizontal?Y(0,elapsed):X(0,elapsed),right=Horizontal?Y(1,elapsed):X(1,elapsed),line=Horizontal?Row:Column,side=Horizontal?Height:Width;
@@ -211,10 +211,10 @@ public sealed class GolfBoard
         Start=Top=random.Next(4,11);Direction=random.Next(2)==0?-1:1;
         // These three ranks form the only winning chain: Start±1, ±2, ±3.
         var deck=new List<int>{Start+Direction,Start+2*Direction,Start+3*Direction};
-        var used=new List<int>();
+        var spare=new List<int>();
         for(int rank=1;rank<=13;rank++)
-            if(Direction>0?rank<Start-1||rank>Start+4:rank<Start-4||rank>Start+1)used.Add(rank);
-        for(int i=0;i<4;i++){int index=random.Next(used.Count);deck.Add(used[index]);used.RemoveAt(index);}
+            if(Direction>0?rank<Start-1||rank>Start+4:rank<Start-4||rank>Start+1)spare.Add(rank);
+        for(int i=0;i<4;i++){int index=random.Next(spare.Count);deck.Add(spare[index]);spare.RemoveAt(index);}
         for(int i=6;i>0;i--){int j=random.Next(i+1);(deck[i],deck[j])=(deck[j],deck[i]);}
         // All seven ranks are distinct, so random suits can never give two equal cards.
         for(int i=0;i<7;i++)Cards[i]=deck[i]+13*random.Next(4);
@@ -330,7 +330,7 @@ public sealed class Plugin:BaseUnityPlugin
         }
         void Family(GenericSkill slot,string name,SkillDef[] definitions)
         {
-            var family=ScriptableObject.CreateInstance<SkillFamily>();family.name=name;family.variants=definitions.Select(fd=>new SkillFamily.Variant{skillDef=fd}).ToArray();
+            var family=ScriptableObject.CreateInstance<SkillFamily>();family.name=name;family.variants=definitions.Select(definition=>new SkillFamily.Variant{skillDef=definition}).ToArray();
             // The family is assigned through a private field because the slot exposes no setter.
             typeof(GenericSkill).GetField("_skillFamily",BindingFlags.Instance|BindingFlags.NonPublic).SetValue(slot,family);pack.skillFamilies.Add(family);
         }

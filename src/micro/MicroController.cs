@@ -81,19 +81,19 @@ public sealed class MicroController : NetworkBehaviour {
 		Round++; inputs.Clear();
 		var kind = deck.Next(null);
 		bool survive = kind == MicrogameKind.SkiFree || kind == MicrogameKind.Tetris || kind == MicrogameKind.Pinball;
-		float base0 = kind == MicrogameKind.Minesweeper || kind == MicrogameKind.Rodent || kind == MicrogameKind.Golf ||
+		float baseSeconds = kind == MicrogameKind.Minesweeper || kind == MicrogameKind.Rodent || kind == MicrogameKind.Golf ||
 			kind == MicrogameKind.Paint || kind == MicrogameKind.SkiFree || kind == MicrogameKind.Chips ? 7f :
 			kind == MicrogameKind.Tetris ? 7f : kind == MicrogameKind.Pinball ? 9f : 4.5f;
 		int diff = RoR2.Run.instance ? (int)RoR2.Run.instance.selectedDifficulty : 1;
 		int tier=DifficultyRules.NamedTier(RoR2.Run.instance ? RoR2.Run.instance.ambientLevel : 1f,3f);
 		var author=AuthoredCatalog.Game((byte)kind);
 		// An authored entry overrides both the duration and the survive mode chosen above.
-		if(author != null) { base0=author.seconds; survive=author.mode=="survive"; }
-		var shared = DifficultyRules.PuzzleSeconds(base0, diff, tier);
+		if(author != null) { baseSeconds=author.seconds; survive=author.mode=="survive"; }
+		var shared = DifficultyRules.PuzzleSeconds(baseSeconds, diff, tier);
 		// The seed mixes the round with netId, so rounds and controllers get different seeds, e.g.
 		// round 2 with netId 5 gives 2*7919+5 = 15843.
 		Game = new GameSession(kind, (int)(Round * 7919u + netId.Value),
-			survive ? base0 : shared, survive ? DifficultyRules.SurvivalSpeed(diff,tier) : 1f);
+			survive ? baseSeconds : shared, survive ? DifficultyRules.SurvivalSpeed(diff,tier) : 1f);
 		Phase = MicroPhase.Prompt; phaseAt = Time.fixedTime + 1.15f; Sync();
 	}
 	private void Sync() { SetDirtyBit(1u); }

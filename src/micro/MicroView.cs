@@ -330,7 +330,6 @@ namespace Micro
         private static void DrawPipes(GameSession actor,Vector2 pointer)
         {
             if(actor.Pipes==null)return;
-            int required=actor.Pipes.Required;
             Fill(new Rect(140,130,680,344),new Color(.5f,0,.5f));
             Bevel(new Rect(208,147,267,267),Gray,true);
             PipeBoard pipeBoard=actor.Pipes;
@@ -560,8 +559,8 @@ namespace Micro
             for(int i=0;i<2;i++)Card(new Rect(340+i*60,178,52,71),board.DealerCards[i]);
             GameText(new Rect(620,158,165,28),"NEXT CARD",14); Card(new Rect(675,191,52,71),board.Next);
             // After a Hit, the total includes the next card, with its rank capped at 10.
-            int options=board.Player+(actor.GameResolved&&actor.CommittedChoice==0?Mathf.Min(10,GolfBoard.Rank(board.Next)):0);
-            GameText(new Rect(200,274,450,28),"PLAYER  "+options,18);
+            int total=board.Player+(actor.GameResolved&&actor.CommittedChoice==0?Mathf.Min(10,GolfBoard.Rank(board.Next)):0);
+            GameText(new Rect(200,274,450,28),"PLAYER  "+total,18);
             for(int i=0;i<2;i++)Card(new Rect(340+i*60,309,52,71),board.PlayerCards[i]);
             if(actor.GameResolved&&actor.CommittedChoice==0)Card(new Rect(460,309,52,71),board.Next);
             if(Button(new Rect(290,406,170,34),pointer,"HIT"))Send(0);

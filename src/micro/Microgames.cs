@@ -80,7 +80,7 @@ namespace Micro {
         /// 5 and 8 with decoy 2; the shuffle only moves these three. Cards 0 to 2 are random and
         /// can never be clicked.
         /// </summary>
-        public TombBoard(int seed) { var r = new Random(seed); for (int i = 0; i < 3; i++) Cards[i] = r.Next(1, 13); int rarea = r.Next(1, 13); int garea = 13 - rarea; int rlow; do rlow = r.Next(1, 13); while (rlow == rarea || rlow == garea); Cards[3] = rarea; Cards[4] = garea; Cards[5] = rlow; for (int i = 5; i > 3; i--) { int j = r.Next(3, i + 1); int s = Cards[i]; Cards[i] = Cards[j]; Cards[j] = s; } }
+        public TombBoard(int seed) { var r = new Random(seed); for (int i = 0; i < 3; i++) Cards[i] = r.Next(1, 13); int first = r.Next(1, 13); int second = 13 - first; int decoy; do decoy = r.Next(1, 13); while (decoy == first || decoy == second); Cards[3] = first; Cards[4] = second; Cards[5] = decoy; for (int i = 5; i > 3; i--) { int j = r.Next(3, i + 1); int swap = Cards[i]; Cards[i] = Cards[j]; Cards[j] = swap; } }
         /// <summary>
         /// Returns 0 for a first pick or an unpick, 1 when the two picks sum to 13, and -1
         /// otherwise; the selection stays set after a result.

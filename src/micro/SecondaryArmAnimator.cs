@@ -95,10 +95,10 @@ namespace Micro;
         // Box-mode crossfades run only when scrolling changes, not every frame.
         if (wantsScroll != scrolling)
         {
-            var body = Driver.GetLayerIndex("Body");
-            var stance = Driver.GetLayerIndex("Stance, Override");
-            if (body >= 0) Driver.CrossFadeInFixedTime(wantsScroll ? "BoxModeEnter" : "BoxModeExit", 0.1f, body);
-            if (stance >= 0) Driver.CrossFadeInFixedTime(wantsScroll ? "PutAwayGun" : "Empty", 0.1f, stance);
+            var bodyLayer = Driver.GetLayerIndex("Body");
+            var stanceLayer = Driver.GetLayerIndex("Stance, Override");
+            if (bodyLayer >= 0) Driver.CrossFadeInFixedTime(wantsScroll ? "BoxModeEnter" : "BoxModeExit", 0.1f, bodyLayer);
+            if (stanceLayer >= 0) Driver.CrossFadeInFixedTime(wantsScroll ? "PutAwayGun" : "Empty", 0.1f, stanceLayer);
             scrolling = wantsScroll;
         }
         // The parameter list is read once; later frames reuse the cached array.
