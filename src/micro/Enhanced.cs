@@ -155,7 +155,7 @@ public sealed class ScrollState : ToolbotDash
         var center = capsule.transform.TransformPoint(capsule.center);
         var axis = capsule.transform.up * half;
         foreach (var collider in Physics.OverlapCapsule(center - axis, center + axis, radius,
-            (int)LayerIndex.entityPrecise.mask, QueryTriggerInteraction.Collide))
+            LayerIndex.entityPrecise.mask, QueryTriggerInteraction.Collide))
         {
             var hurtBox = collider.GetComponent<HurtBox>();
             var health = hurtBox ? hurtBox.healthComponent : null;

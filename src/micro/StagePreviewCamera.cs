@@ -37,7 +37,7 @@ internal sealed class StagePreviewCamera : RoR2.ICameraStateProvider, System.IDi
         // Views from 8 units behind along the original horizontal facing and 5 units up.
         var offset = -direction.normalized * 8f + Vector3.up * 5f;
         if (Physics.SphereCast(target, 0.3f, offset.normalized, out var hit, offset.magnitude,
-            (int)RoR2.LayerIndex.world.mask, QueryTriggerInteraction.Ignore))
+            RoR2.LayerIndex.world.mask, QueryTriggerInteraction.Ignore))
             offset = offset.normalized * Mathf.Max(0.6f, hit.distance - 0.3f);
         preview.position = target + offset;
         preview.rotation = RoR2.Util.QuaternionSafeLookRotation(target - preview.position);
