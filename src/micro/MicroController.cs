@@ -209,10 +209,10 @@ public sealed class MicroController : NetworkBehaviour {
 		Phase = win ? MicroPhase.Success : MicroPhase.Failure; phaseAt = Time.fixedTime + 1.2f;
 		// The target is checked again because it may have died or changed team while the game ran.
 		if(win && target && target.healthComponent.alive && TeamManager.IsTeamEnemy(Body.teamComponent.teamIndex, target.teamComponent.teamIndex)) {
-			bool staged = target.isBoss || target.isChampion;
+			bool boss = target.isBoss || target.isChampion;
 			var info = new DamageInfo { attacker = Body.gameObject, inflictor = Body.gameObject,
-				damage = MicroRules.Damage(target.healthComponent.fullCombinedHealth, staged), procCoefficient = 0f, crit = false,
-				position = target.corePosition, damageType = staged ? DamageType.Generic : DamageType.BypassArmor | DamageType.BypassOneShotProtection };
+				damage = MicroRules.Damage(target.healthComponent.fullCombinedHealth, boss), procCoefficient = 0f, crit = false,
+				position = target.corePosition, damageType = boss ? DamageType.Generic : DamageType.BypassArmor | DamageType.BypassOneShotProtection };
 			// Proc coefficient is zero, so the hit triggers no item procs.
 			using(new ItemAttackScope(Body)) target.healthComponent.TakeDamage(info);
 		}

@@ -235,8 +235,8 @@ namespace Micro
             {
                 // Only the first three choices can be clicked. Slots 3 to 8 are greyed
                 // placeholders with fixed numbers.
-                Rect rect=new Rect(505+(i%3)*68,181+(i/3)*68,66,66); bool hidden=i>=3;
-                if(!hidden){VexTile(rect,actor.Vex.Choices[i],rect.Contains(pointer));if(Clicked(rect,pointer))Send(i);}
+                Rect rect=new Rect(505+(i%3)*68,181+(i/3)*68,66,66); bool placeholder=i>=3;
+                if(!placeholder){VexTile(rect,actor.Vex.Choices[i],rect.Contains(pointer));if(Clicked(rect,pointer))Send(i);}
                 else {Color oldColor=GUI.color; GUI.color=new Color(.6f,.6f,.6f); VexTile(rect,new[]{1,2,3,4}); GUI.color=oldColor;}
             }
         }
@@ -468,8 +468,8 @@ namespace Micro
             // Until something is filled, the canvas shows the target colour's name in that colour.
             if(board.Fill<0)
             {
-                GUIStyle hidden=new GUIStyle(large){fontSize=52}; hidden.normal.textColor=Ink(board.Target);
-                Label(sourcePicture,PaintBoard.Names[board.Target],hidden);
+                GUIStyle targetName=new GUIStyle(large){fontSize=52}; targetName.normal.textColor=Ink(board.Target);
+                Label(sourcePicture,PaintBoard.Names[board.Target],targetName);
             }
             if(Clicked(Map(27,59,21,23),pointer))Send(0);
             if(Clicked(Map(5,106,21,23),pointer))Send(1);
